@@ -1,0 +1,375 @@
+Option Strict On
+''' <summary>
+''' Variant of L3_BorderessForm with separate horizontal and vertical resizing and a Movable switch.
+''' Its title bar keeps one color whether the form is active or not.
+''' </summary>
+Public Class L3_BorderessForm2
+
+#Region "マウスでリサイズを不能にする"
+
+    Private Const WM_NCHITTEST As Integer = &H84
+
+    '"ヒット（当たり）はしなかった"
+    Private Const HTERROR As Integer = -2
+    Private Const HTTRANSPARENT As Integer = -1
+    Private Const HTNOWHERE As Integer = 0
+    '"クライアント領域にヒット（マウスがある）"
+    Private Const HTCLIENT As Integer = 1
+    '"キャプション（タイトルバー）上にあり移動可能"
+    Private Const HTCAPTION As Integer = 2
+    Private Const HTSYSMENU As Integer = 3
+    Private Const HTGROWBOX As Integer = 4
+    Private Const HTSIZE As Integer = 4
+    Private Const HTMENU As Integer = 5
+    Private Const HTHSCROLL As Integer = 6
+    Private Const HTVSCROLL As Integer = 7
+    Private Const HTMINBUTTON As Integer = 8
+    Private Const HTMAXBUTTON As Integer = 9
+    '"画面左端"
+    Private Const HTLEFT As Integer = 10
+    '"画面右端"
+    Private Const HTRIGHT As Integer = 11
+    '"画面上端"
+    Private Const HTTOP As Integer = 12
+    '"画面左上隅"
+    Private Const HTTOPLEFT As Integer = 13
+    '"画面右上隅"
+    Private Const HTTOPRIGHT As Integer = 14
+    '"画面下端"
+    Private Const HTBOTTOM As Integer = 15
+    '"画面左下隅"
+    Private Const HTBOTTOMLEFT As Integer = 16
+    '"画面右下隅"
+    Private Const HTBOTTOMRIGHT As Integer = 17
+    Private Const HTBORDER As Integer = 18
+    Private Const HTREDUCE As Integer = HTMINBUTTON
+    Private Const HTZOOM As Integer = HTMAXBUTTON
+    Private Const HTSIZEFIRST As Integer = HTLEFT
+    Private Const HTSIZELAST As Integer = HTBOTTOMRIGHT
+
+    Protected Overloads Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
+        Select Case m.Msg
+            Case WM_NCHITTEST
+                ' LParam holds the cursor in screen coordinates: X in the low 16 bits and Y in the
+                ' next 16, each signed.
+                Dim lp As Long = m.LParam.ToInt64()
+                ' Shifting left then right by 16 sign-extends each word, so a low word of &HFFF6
+                ' gives 65526, then -10. Monitors left of or above the primary give negative
+                ' values.
+                Dim pos As Point = Me.PointToClient(New Point( _
+                        (CInt(lp And &HFFFFL) << 16) >> 16, (CInt((lp >> 16) And &HFFFFL) << 16) >> 16))
+                ' Only points inside the client rectangle, edges included, are classified. Others
+                ' go to the base handler.
+                If Me.ClientRectangle.Right >= pos.X _
+                AndAlso Me.ClientRectangle.Left <= pos.X _
+                AndAlso Me.ClientRectangle.Top <= pos.Y _
+                AndAlso Me.ClientRectangle.Bottom >= pos.Y _
+                Then
+                    ' When Movable is False this test fails and the point goes on to the resize
+                    ' checks, so the title bar no longer drags the window. When movable, the title
+                    ' bar wins over the resize band.
+                    If (Movable AndAlso _titleBarRect.Left <= pos.X And pos.X <= (_titleBarRect.Left + _titleBarRect.Width)) _
+                        AndAlso _titleBarRect.Top < pos.Y And pos.Y <= (_titleBarRect.Top + _titleBarRect.Height) _
+                        Then
+                        m.Result = New IntPtr(HTCAPTION)
+                        Exit Sub
+                    Else
+
+                        ' Corners need both directions. Every branch below applies only in Normal
+                        ' window state.
+                        If SizableHrizonal AndAlso SizableVertical AndAlso WindowState = FormWindowState.Normal Then
+                            'リサイズ枠の範囲内か調べ、適切な値を返す
+                            If pos.X < Me.ClientRectangle.Left + _ResizeBorderWidth Then
+                                ' The band is _ResizeBorderWidth pixels deep. With 4 and a client
+                                ' width of 292, X 0 to 3 is left and X 289 to 292 right.
+                                If pos.Y < Me.ClientRectangle.Top + _ResizeBorderWidth Then
+                                    m.Result = New IntPtr(HTTOPLEFT)
+                                    Exit Sub
+                                ElseIf pos.Y > Me.ClientRectangle.Bottom - _ResizeBorderWidth Then
+                                    m.Result = New IntPtr(HTBOTTOMLEFT)
+                                    Exit Sub
+                                Else
+                                    m.Result = New IntPtr(HTLEFT)
+                                    Exit Sub
+                                End If
+                            ElseIf pos.X > Me.ClientRectangle.Right - _ResizeBorderWidth Then
+                                If pos.Y < Me.ClientRectangle.Top + _ResizeBorderWidth Then
+                                    m.Result = New IntPtr(HTTOPRIGHT)
+                                    Exit Sub
+                                ElseIf pos.Y > Me.ClientRectangle.Bottom - _ResizeBorderWidth Then
+                                    m.Result = New IntPtr(HTBOTTOMRIGHT)
+                                    Exit Sub
+                                Else
+                                    m.Result = New IntPtr(HTRIGHT)
+                                    Exit Sub
+                                End If
+                            Else
+                                If pos.Y < Me.ClientRectangle.Top + _ResizeBorderWidth Then
+                                    m.Result = New IntPtr(HTTOP)
+                                    Exit Sub
+                                ElseIf pos.Y > Me.ClientRectangle.Bottom - _ResizeBorderWidth Then
+                                    m.Result = New IntPtr(HTBOTTOM)
+                                    Exit Sub
+                                End If
+                            End If
+                        ElseIf SizableHrizonal AndAlso Not SizableVertical AndAlso WindowState = FormWindowState.Normal Then
+                            'リサイズ枠の範囲内か調べ、適切な値を返す
+                            If pos.X < Me.ClientRectangle.Left + _ResizeBorderWidth Then
+
+                                ' With only horizontal resizing, the whole left and right bands
+                                ' resize width only, corners included. The top and bottom stay
+                                ' client area.
+                                m.Result = New IntPtr(HTLEFT)
+                                Exit Sub
+
+                            ElseIf pos.X > Me.ClientRectangle.Right - _ResizeBorderWidth Then
+                                m.Result = New IntPtr(HTRIGHT)
+                                Exit Sub
+
+                            End If
+                        ElseIf Not SizableHrizonal AndAlso SizableVertical AndAlso WindowState = FormWindowState.Normal Then
+                            'リサイズ枠の範囲内か調べ、適切な値を返す
+
+                            If pos.Y < Me.ClientRectangle.Top + _ResizeBorderWidth Then
+                                ' With only vertical resizing, the whole top and bottom bands
+                                ' resize height only. The left and right stay client area.
+                                m.Result = New IntPtr(HTTOP)
+                                Exit Sub
+                            ElseIf pos.Y > Me.ClientRectangle.Bottom - _ResizeBorderWidth Then
+                                m.Result = New IntPtr(HTBOTTOM)
+                                Exit Sub
+                            End If
+
+                        End If
+                    End If
+                End If
+        End Select
+        ' Reached for other messages and for every hit test not answered above. This includes
+        ' every point when both sizing flags are False.
+        MyBase.WndProc(m)
+    End Sub
+#End Region
+
+#Region "フォームの色んな部分"
+
+    Private Sub PaintBase()
+        '色んな関数を呼んでフォームを描く
+
+        Dim TopMaxWidth As Integer
+
+        ' Draws on a Graphics from CreateGraphics. It is called from OnPaint and from setters so
+        ' changes show at once.
+        Dim g As System.Drawing.Graphics = Me.CreateGraphics()
+
+        ' Layout is computed before _titleBarRect is read below.
+        Call CalcLayout()
+
+        Dim p1 = New Pen(_borderColor_Light, 1)
+        Dim p2 = New Pen(_borderColor_Dark1, 1)
+        Dim p3 = New Pen(_borderColor_Dark2, 1)
+        ' 0 draws no shade. 1 draws light top and left lines and dark bottom and right lines. 2
+        ' insets the light lines by one pixel, adds a mid-gray inset line, and a darker outermost
+        ' bottom and right line.
+        Select Case BorderShadeWidth
+            Case 1
+                g.DrawLine(p1, 0, 0, Width, 0)
+                g.DrawLine(p1, 0, 0, 0, Height)
+                g.DrawLine(p2, 0, Height - 1, Width, Height - 1)
+                g.DrawLine(p2, Width - 1, 0, Width - 1, Height)
+            Case 2
+                g.DrawLine(p1, 1, 1, Width - 1, 1)
+                g.DrawLine(p1, 1, 1, 1, Height - 1)
+                g.DrawLine(p2, 1, Height - 2, Width, Height - 2)
+                g.DrawLine(p2, Width - 2, 1, Width - 2, Height)
+                g.DrawLine(p3, 0, Height - 1, Width, Height - 1)
+                g.DrawLine(p3, Width - 1, 0, Width - 1, Height)
+        End Select
+
+        With _titleBarRect
+            TopMaxWidth = BorderWidth
+        End With
+
+
+        ' Always TitleBarColor: this form has no inactive color and no Activated or Deactivate
+        ' handlers.
+        Dim s2 As New SolidBrush(TitleBarColor)
+
+
+        g.FillRectangle(s2, _titleBarRect.Left, _titleBarRect.Top, _titleBarRect.Width, _titleBarRect.Height)
+
+        g.Flush()
+        g.Dispose()
+    End Sub
+
+    Enum eTitleBarDock
+        Top
+        Left
+        Bottom
+        Right
+    End Enum
+
+#End Region
+
+#Region "プロパティ"
+
+    '標準プロパティ
+    'Property BackColor
+    'Top,Left,Width,Heightは本クラスのプロパティを使わないが標準プロパティを使う
+
+    Private _titleBarRect As Rectangle
+    Private _borderColor_Light As Color = Color.FromArgb(255, 255, 255)
+    Private _borderColor_Dark1 As Color = Color.FromArgb(128, 128, 128)
+    Private _borderColor_Dark2 As Color = Color.FromArgb(64, 64, 64)
+
+    Private _sizableHorizonal As Boolean = True
+    <System.ComponentModel.EditorBrowsable(ComponentModel.EditorBrowsableState.Advanced), _
+      System.ComponentModel.Browsable(True), _
+     System.ComponentModel.Category("カスタム"), _
+     System.ComponentModel.Description("サイズ変更（水平方向）")>
+    Public Property SizableHrizonal() As Boolean
+        Get
+            Return _sizableHorizonal
+        End Get
+        Set(ByVal Value As Boolean)
+            _sizableHorizonal = Value
+        End Set
+    End Property
+
+    Private _sizableVertical As Boolean = True
+    <System.ComponentModel.Browsable(True), _
+    System.ComponentModel.EditorBrowsable(ComponentModel.EditorBrowsableState.Advanced), _
+    System.ComponentModel.Category("カスタム"), _
+    System.ComponentModel.Description("サイズ変更（垂直方向）")>
+    Public Property SizableVertical() As Boolean
+        Get
+            Return _sizableVertical
+        End Get
+        Set(ByVal Value As Boolean)
+            _sizableVertical = Value
+        End Set
+    End Property
+
+    Private _movable As Boolean = True
+    <System.ComponentModel.Browsable(True), _
+    System.ComponentModel.EditorBrowsable(ComponentModel.EditorBrowsableState.Advanced), _
+    System.ComponentModel.Category("カスタム"), _
+     System.ComponentModel.Description("移動可否")>
+    Public Property Movable() As Boolean
+        Get
+            Return _movable
+        End Get
+        Set(ByVal Value As Boolean)
+            _movable = Value
+        End Set
+    End Property
+
+    Private _borderWidth As Integer = 3
+    <System.ComponentModel.Browsable(True), _
+    System.ComponentModel.EditorBrowsable(ComponentModel.EditorBrowsableState.Advanced), _
+    System.ComponentModel.Category("カスタム"), _
+     System.ComponentModel.Description("ボーダー太さ")>
+    Public Property BorderWidth() As Integer
+        Get
+            Return _borderWidth
+        End Get
+        Set(ByVal Value As Integer)
+            _borderWidth = Value
+            PaintBase()
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Depth in pixels of the edge band that resizes. It is not exposed as a property.
+    ''' </summary>
+    Private _ResizeBorderWidth As Integer = 4
+
+    Private _titleBarWidth As Integer = 16
+    <System.ComponentModel.Browsable(True), _
+    System.ComponentModel.EditorBrowsable(ComponentModel.EditorBrowsableState.Advanced), _
+    System.ComponentModel.Category("カスタム"), _
+     System.ComponentModel.Description("タイトルバー太さ")>
+    Public Property TitleBarWidth() As Integer
+        Get
+            Return _titleBarWidth
+        End Get
+        Set(ByVal Value As Integer)
+            _titleBarWidth = Value
+            PaintBase()
+        End Set
+    End Property
+
+    Private _titleBarColor As Color = SystemColors.ActiveCaption
+    <System.ComponentModel.Browsable(True), _
+    System.ComponentModel.EditorBrowsable(ComponentModel.EditorBrowsableState.Advanced), _
+    System.ComponentModel.Category("カスタム"), _
+     System.ComponentModel.Description("タイトルバー色")>
+    Public Property TitleBarColor() As Color
+        Get
+            Return _titleBarColor
+        End Get
+        Set(ByVal Value As Color)
+            _titleBarColor = Value
+            PaintBase()
+        End Set
+    End Property
+
+    Private _titleBarDock As eTitleBarDock = eTitleBarDock.Top
+    <System.ComponentModel.Browsable(True), _
+    System.ComponentModel.EditorBrowsable(ComponentModel.EditorBrowsableState.Advanced), _
+    System.ComponentModel.Category("カスタム"), _
+     System.ComponentModel.Description("タイトルバー位置")>
+    Public Property TitleBarDoc() As eTitleBarDock
+        Get
+            Return _titleBarDock
+        End Get
+        Set(ByVal Value As eTitleBarDock)
+            _titleBarDock = Value
+            PaintBase()
+        End Set
+    End Property
+
+
+    Private _borderShadeWidth As Integer = 2
+    <System.ComponentModel.Browsable(True), _
+    System.ComponentModel.EditorBrowsable(ComponentModel.EditorBrowsableState.Advanced), _
+    System.ComponentModel.Category("カスタム"), _
+     System.ComponentModel.Description("ボーダーの影の太さ")>
+    Public Property BorderShadeWidth() As Integer
+        Get
+            Return _borderShadeWidth
+        End Get
+        Set(ByVal Value As Integer)
+            ' Clamped to 0..2: 5 becomes 2, -1 becomes 0. This setter does not repaint, so the
+            ' change shows on the next paint.
+            _borderShadeWidth = System.Math.Max(System.Math.Min(Value, 2), 0)
+        End Set
+    End Property
+#End Region
+
+#Region "コンストラクタ"
+
+    Public Sub New()
+
+        InitializeComponent()
+        PaintBase()
+    End Sub
+
+#End Region
+
+#Region "イベント（非垂れ流し）"
+
+    Private Sub L3_BorderessForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Handles MyBase.Load
+        ' ResizeRedraw invalidates the whole form on resize. Without it, old right and bottom
+        ' border lines would remain.
+        SetStyle(ControlStyles.ResizeRedraw, True)
+    End Sub
+
+    Protected Overloads Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        MyBase.OnPaint(e)
+        ' Drawn after the base paint so the border and title bar sit over the background.
+        PaintBase()
+    End Sub
+#End Region
+
+End Class
