@@ -862,7 +862,7 @@ Public Class ConfigFilterContol
         End Try
     End Sub
 
-    Private WithEvents SoundControler As New SoundControler
+    Private WithEvents SoundControler As New L3.SoundControler
 
     Private Sub SoundTestButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SoundTestButton.Click
         Dim soundFile As String = String.Empty

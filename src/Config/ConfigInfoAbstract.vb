@@ -169,7 +169,7 @@ Namespace Config
         End Function
     End Class
 
-    Class Keyword_Bak
+    Class Keyword
         Friend IsError As Boolean = False
 
         Friend KeywordType As eKeywordType

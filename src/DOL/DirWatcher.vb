@@ -23,7 +23,7 @@ Namespace DOL
                 _fileWatcher = New FileSystemWatcher()
                 With _fileWatcher
                     .Path = _directory
-                    If Main.IsDebugMode Then
+                    If GlobalVar.IsDebugMode Then
                         ' An empty filter reports every file, so debug test files are seen as
                         ' well.
                         .Filter = ""

@@ -9,6 +9,7 @@ Namespace DOL
         Private Const TarkerLength As Integer = 16
 
         Public Enum eLogType
+            None = 0
             Chat = 1
             Send
             Recv

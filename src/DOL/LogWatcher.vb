@@ -146,7 +146,7 @@ Namespace DOL
             End If
 
             ' Tester files have no footer; once set, the count stays 0 for this watcher.
-            If Main.IsDebugMode AndAlso Path.GetFileName(_logFilePath).Substring(0, 12) = "JALMERIX_Tester" Then
+            If GlobalVar.IsDebugMode AndAlso Path.GetFileName(_logFilePath).Substring(0, 12) = "JALMERIX_Tester" Then
                 _footerLineCount = 0
             End If
             ' Example: 5 header, 10 body and 2 footer lines with 7 already loaded give 17 -

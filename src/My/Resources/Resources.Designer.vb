@@ -237,6 +237,16 @@ Namespace My.Resources
             End Get
         End Property
 
+        '''<summary>
+        '''  Looks up a localized resource of type System.Drawing.Bitmap.
+        '''</summary>
+        Friend ReadOnly Property WindowSample() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("WindowSample", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
         Friend ReadOnly Property 海戦ログ() As String
             Get
                 Return ResourceManager.GetString("海戦ログ", resourceCulture)

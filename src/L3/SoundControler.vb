@@ -1,7 +1,7 @@
 Imports System.Runtime.InteropServices
 Imports System.Text
 
-Namespace Common
+Namespace L3
 ''' <summary>
 ''' Plays alert sounds: a known system sound name, or otherwise a media file through Windows Media
 ''' Player.

@@ -1,0 +1,2 @@
+Partial Friend Class FormHandleThread
+End Class

@@ -1,0 +1,4 @@
+Namespace L3
+Friend Class TextTable
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace L3
+Friend Class Util
+End Class
+End Namespace

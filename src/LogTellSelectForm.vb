@@ -1,0 +1,4 @@
+Friend Class LogTellSelectForm
+    Inherits Form
+    Friend Event LogWindowSelected(ByVal name As String)
+End Class

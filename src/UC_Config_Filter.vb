@@ -1,0 +1,3 @@
+Public Class UC_Config_Filter
+    Inherits UserControl
+End Class

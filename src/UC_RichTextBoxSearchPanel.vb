@@ -1,0 +1,3 @@
+Public Class UC_RichTextBoxSearchPanel
+    Inherits UserControl
+End Class
