@@ -43,7 +43,7 @@ Class LogWritter
 
 #Region "メソッド"
     Friend Sub WriteLines(ByVal lines As List(Of LogInfo))
-        Logger.Log(20, "Start")
+        L3.Logger.Log(20, "Start")
         Util.CreateDirectory(System.IO.Path.GetDirectoryName(_saveFilePath))
         If System.IO.File.Exists(_saveFilePath) = False Then
             ' StreamWriter defaults to UTF-8 without a byte order mark, and WriteLine ends lines
@@ -51,16 +51,16 @@ Class LogWritter
             Dim writter As StreamWriter = New StreamWriter(_saveFilePath)
             For Each line As String In HeaderLines
                 writter.WriteLine(line)
-                Logger.Log(2, line)
+                L3.Logger.Log(2, line)
             Next
             For Each logInfo As LogInfo In lines
                 Dim strLine As String = logInfo.LineHtmlDT
                 writter.WriteLine(strLine)
-                Logger.Log(2, strLine)
+                L3.Logger.Log(2, strLine)
             Next
             For Each line As String In FooterLines
                 writter.WriteLine(line)
-                Logger.Log(2, line)
+                L3.Logger.Log(2, line)
             Next
             writter.Close()
             writter.Dispose()
@@ -77,20 +77,20 @@ Class LogWritter
                 bytes = StringToBytes(strLine & vbCrLf)
                 fs.Write(bytes, 0, bytes.Length)
                 fs.Flush()
-                Logger.Log(2, strLine)
+                L3.Logger.Log(2, strLine)
             Next
             For Each line As String In FooterLines
                 bytes = StringToBytes(line & vbCrLf)
                 fs.Write(bytes, 0, bytes.Length)
                 fs.Flush()
-                Logger.Log(2, line)
+                L3.Logger.Log(2, line)
             Next
             fs.Close()
             fs.Dispose()
             fs = Nothing
         End If
 
-        Logger.Log(20, "End")
+        L3.Logger.Log(20, "End")
     End Sub
 
     Private Function StringToBytes(ByVal str As String) As Byte()
