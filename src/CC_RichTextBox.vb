@@ -339,7 +339,8 @@ Public Class CC_RichTextBox
 
         Private Function GetTemplate() As String
             Dim result As String = ""
-            result = _baseRTF
+            ' Line ends are made CRLF first: Mono's RichTextBox writes its Rtf with bare LF.
+            result = Regex.Replace(_baseRTF, "\r?\n", vbCrLf)
             Dim reg As New Regex("\{\\colortbl(.+?)\}")
             If reg.IsMatch(result) Then
                 result = reg.Replace(result, "{%ColorTable%}")
