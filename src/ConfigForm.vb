@@ -146,10 +146,13 @@ Friend Class ConfigForm
             _tempConfigInfo.Save()
 
             '情報をリフレッシュする()
-            _tempConfigInfo.Refresh()
+            ' 編集中の情報とは別に読み直し、マッチング情報を作ってから差し替える
+            Dim configInfo As New Config.ConfigInfo
+            configInfo.Load()
+            configInfo.Refresh()
 
             '保持している情報を更新する()
-            GlobalVar.ConfigInfo = _tempConfigInfo
+            GlobalVar.ConfigInfo = configInfo
 
             '不要なファイルを削除する()
             For Each Filename_ As String In Files

@@ -53,7 +53,8 @@ Friend Class UC_Config_Call
         ' Rebuilt from the list view, so order, renames and removals made in the list carry over.
         configInfo.CallInfoList = New Config.CallInfoList
         For Each item As ListViewItem In Me.KeywordGroupListView.Items
-            Dim info As Config.CallInfo = CType(item.Tag, Config.CallInfo)
+            ' 新規作成して一度も選択していない項目はTagが無いので、空のカテゴリとする
+            Dim info As Config.CallInfo = If(CType(item.Tag, Config.CallInfo), New Config.CallInfo)
             ' Category is taken from the item text because the saved CallInfo is new and carries
             ' none.
             info.Category = item.Text

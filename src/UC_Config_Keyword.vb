@@ -38,7 +38,7 @@ Public Class UC_Config_Keyword
     '//////////////////////////////////////////////////////////////////////////
     'プロパティ設定
 
-    Friend Sub Initialize(ByVal configInfo As ConfigInfo, ByVal keywords As List(Of Config.Keyword))
+    Friend Sub Initialize(ByVal configInfo As Config.ConfigInfo, ByVal keywords As List(Of Config.Keyword))
         Me.SuspendLayout()
 
         ' _colorInfo must be set before the rows are built, because CreateListItem reads it for
@@ -83,7 +83,7 @@ Public Class UC_Config_Keyword
     ''' The caller's list is replaced by a new list built from the rows. The Keyword objects in it
     ''' are the same ones held in the rows' Tags.
     ''' </summary>
-    Friend Sub ApplyTempConfig(ByVal configInfo As ConfigInfo, ByRef keywords As List(Of Config.Keyword))
+    Friend Sub ApplyTempConfig(ByVal configInfo As Config.ConfigInfo, ByRef keywords As List(Of Config.Keyword))
         keywords = Me.GetKeywordInfo
 
     End Sub
@@ -177,10 +177,10 @@ Public Class UC_Config_Keyword
     End Sub
 
     Private Sub ModifyButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ModifyButton.Click
-        Me.SummaryListView.SuspendLayout()
-
         Dim result As Boolean = IsRegistCheck()
         If result = False Then Return
+
+        Me.SummaryListView.SuspendLayout()
 
         Dim item As ListViewItem = Me.GetEditPanel(True)
 
@@ -197,10 +197,10 @@ Public Class UC_Config_Keyword
     End Sub
 
     Private Sub AppendButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AppendButton.Click
-        Me.SummaryListView.SuspendLayout()
-
         Dim result As Boolean = IsRegistCheck()
         If result = False Then Return
+
+        Me.SummaryListView.SuspendLayout()
 
         Dim item As ListViewItem = Me.GetEditPanel(False)
 

@@ -41,7 +41,7 @@ Partial Friend Class UC_Config_KeywordSet
     ''' <summary>
     ''' コントロールを初期化します。
     ''' </summary>
-    Friend Sub Initialize(ByVal configInfo As ConfigInfo, ByVal keywordSet As KeywordSet)
+    Friend Sub Initialize(ByVal configInfo As Config.ConfigInfo, ByVal keywordSet As KeywordSet)
 
 
         ' keywordSet must not be Nothing. Target keywords go to the filter control and exception
@@ -54,7 +54,7 @@ Partial Friend Class UC_Config_KeywordSet
     ''' <summary>
     ''' 一時設定から設定をロードします。
     ''' </summary>
-    Friend Sub ApplyTempConfig(ByVal configInfo As ConfigInfo, ByVal keywordSet As KeywordSet)
+    Friend Sub ApplyTempConfig(ByVal configInfo As Config.ConfigInfo, ByVal keywordSet As KeywordSet)
 
         ' As in Initialize, keywordSet must not be Nothing.
         UC_Config_Keyword_Filter.ApplyTempConfig(configInfo, keywordSet.TargetKeywords)

@@ -84,6 +84,8 @@ Namespace Config
         ''' </summary>
         Friend Shared Function Merge(callAction1 As CallAction, callAction2 As CallAction) As CallAction
             Dim result As New CallAction
+            ' 全て無効から始める（Unserializeの既定値は全てFalse・空）
+            result.Unserialize(New Dictionary(Of String, String))
 
             For Each ca As CallAction In {callAction1, callAction2}
                 result.LogIsBold = result.LogIsBold Or ca.LogIsBold

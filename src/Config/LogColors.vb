@@ -8,7 +8,7 @@ Namespace Config
 
     Friend DefaultColors As Dictionary(Of String, String)
     Friend ResetColors As Dictionary(Of String, String)
-    Friend LogColors As Dictionary(Of String, String)
+    Friend Colors As Dictionary(Of String, String)
     ''' <summary>色検出用 色情報</summary>
     Friend DetectColors As List(Of String)
 
@@ -65,8 +65,8 @@ Namespace Config
     ''' anything else gives "".
     ''' </summary>
     Friend Function GetRGBByColorAlias(ByVal colorAlias As String) As String
-      If Me.LogColors.ContainsKey(colorAlias) Then
-        Return Me.LogColors.Item(colorAlias)
+      If Me.Colors.ContainsKey(colorAlias) Then
+        Return Me.Colors.Item(colorAlias)
       ElseIf L3.Util.Colors.IsRGB(colorAlias) Then
         Return colorAlias
       End If
@@ -75,9 +75,9 @@ Namespace Config
 
     Friend Function GetColorAliasByRGB(ByVal rgb As String) As List(Of String)
       Dim l As New List(Of String)
-      For Each item In LogColors
-        ' Case is ignored but "#" is not: defaults are stored without "#", so the argument must
-        ' use the same form as the stored value.
+      For Each item In Colors
+        ' Case is ignored but "#" is not: colours are stored as "#rrggbb", so the argument must
+        ' use the same form.
         If item.Value.ToLower = rgb.ToLower Then
           l.Add(item.Key)
         End If
@@ -97,7 +97,7 @@ Namespace Config
       tt.Columns.Add("LogType")
       tt.Columns.Add("RGB")
       tt.Values = New List(Of Dictionary(Of String, String))
-      For Each item As KeyValuePair(Of String, String) In LogColors
+      For Each item As KeyValuePair(Of String, String) In Colors
         Dim row As New Dictionary(Of String, String)
         row.Add("LogType", item.Key)
         row.Add("RGB", item.Value)
@@ -113,8 +113,8 @@ Namespace Config
       DefaultColors = New Dictionary(Of String, String)
       For Each logType As String In Define.LogKind.Name
         Dim rgb As String = Define.LogKind.DefaultColorRGB(logType)
-        ' Defaults are kept lowercase without "#", e.g. "#FF0000" becomes "ff0000".
-        rgb = rgb.ToLower.Replace("#", "")
+        ' Defaults are kept as lowercase "#rrggbb", e.g. "FF0000" becomes "#ff0000".
+        rgb = "#" & rgb.ToLower.Replace("#", "")
         DefaultColors.Add(logType, rgb)
       Next
 
@@ -138,16 +138,16 @@ Namespace Config
       Next
 
       '' ↑デフォをいったん全て転写してから読み込んだデータを上書きする
-      LogColors = New Dictionary(Of String, String)
+      Colors = New Dictionary(Of String, String)
       For Each item As KeyValuePair(Of String, String) In DefaultColors
-        LogColors.Add(item.Key, item.Value)
+        Colors.Add(item.Key, item.Value)
       Next
       '' 設定情報をコピー（上書き）
       For Each item As KeyValuePair(Of String, String) In loadData
-        If LogColors.ContainsKey(item.Key) Then
-          LogColors(item.Key) = item.Value
+        If Colors.ContainsKey(item.Key) Then
+          Colors(item.Key) = item.Value
         Else
-          LogColors.Add(item.Key, item.Value)
+          Colors.Add(item.Key, item.Value)
         End If
       Next
 
@@ -155,7 +155,7 @@ Namespace Config
       ResetColors = New Dictionary(Of String, String)
       ' ResetColors copies the merged result, so a reset returns to the saved colors, not the
       ' built-in defaults.
-      For Each item As KeyValuePair(Of String, String) In LogColors
+      For Each item As KeyValuePair(Of String, String) In Colors
         ResetColors.Add(item.Key, item.Value)
       Next
 
