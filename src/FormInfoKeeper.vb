@@ -62,7 +62,7 @@ Public Class FormInfoKeeper
     End Sub
 
     Private Sub Form_Resize(ByVal sender As Object, ByVal e As EventArgs)
-        Me._windowState = Me._windowState
+        Me._windowState = Me._form.WindowState
         ' Size is captured only in the normal state, so minimizing or maximizing never overwrites
         ' the saved restore size.
         If Me._form.WindowState <> FormWindowState.Normal Then Return

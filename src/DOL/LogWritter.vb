@@ -46,9 +46,11 @@ Class LogWritter
         L3.Logger.Log(20, "Start")
         Util.CreateDirectory(System.IO.Path.GetDirectoryName(_saveFilePath))
         If System.IO.File.Exists(_saveFilePath) = False Then
-            ' StreamWriter defaults to UTF-8 without a byte order mark, and WriteLine ends lines
-            ' with CRLF, so the footer written here has the length FooterLines computed.
+            ' StreamWriter defaults to UTF-8 without a byte order mark. WriteLine ends lines with
+            ' CRLF (set here, as the default follows the platform), so the footer written here has
+            ' the length FooterLines computed.
             Dim writter As StreamWriter = New StreamWriter(_saveFilePath)
+            writter.NewLine = vbCrLf
             For Each line As String In HeaderLines
                 writter.WriteLine(line)
                 L3.Logger.Log(2, line)

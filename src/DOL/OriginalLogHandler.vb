@@ -71,9 +71,16 @@ Class OriginalLogHandler
                     End If
                 Case SignalInfo.eSignal.TarotEffect
                     signalInfoEnd = signaInfo
+                ' The end is handed on at once, as the "*** ログアウト" line does, so the control
+                ' bar's countdown and the 10/2-minute reminders stop. A later start in the same
+                ' batch is still sent after this loop.
                 Case SignalInfo.eSignal.TarotEnd
                     signalInfoTarot = Nothing
                     signalInfoEnd = Nothing
+                    _DateTime_TarotEnd = Nothing
+                    _DateTime_TarotLast10 = Nothing
+                    _DateTime_TarotLast2 = Nothing
+                    RaiseEvent SendSignal(signaInfo)
                 ' An idle warning is handled like a logout countdown, so its end also goes to
                 ' _DateTime_Logout. A second countdown in the same batch drops the tarot signals.
                 Case SignalInfo.eSignal.LogoutStart, SignalInfo.eSignal.HouchiStart

@@ -121,7 +121,7 @@ Namespace L3
         ''' </summary>
         Private Sub Form_Resize(ByVal sender As Object, ByVal e As EventArgs)
             If Not isAutoSaveSize Then Return
-            _windowState = _windowState
+            _windowState = _form.WindowState
             If Not (_form.WindowState = FormWindowState.Normal) Then Return
             _height = _form.Height
             _width = _form.Width
@@ -131,7 +131,7 @@ Namespace L3
 
         Private Sub Form_Move(ByVal sender As Object, ByVal e As EventArgs)
             If Not IsAutoSaveLocation Then Return
-            _windowState = _windowState
+            _windowState = _form.WindowState
             If Not (_form.WindowState = FormWindowState.Normal) Then Exit Sub
             ' A position is accepted only when the whole window lies on the primary screen;
             ' otherwise the previous value is written again. Example: a window 300 high at Top 900
