@@ -321,7 +321,8 @@ Public Class CC_RichTextBox
 
             End If
 
-            line += " " + expression
+            ' Characters outside ASCII go in as \uN? escapes: Mono's RTF reader turns raw ones into "?".
+            line += " " + Regex.Replace(expression, "[^\x00-\x7F]", Function(m) String.Format("\u{0}?", AscW(m.Value)))
 
             Me._lines.Add(line)
 
