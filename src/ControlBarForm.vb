@@ -171,7 +171,7 @@ Public Class ControlBarForm
         End If
         If DeterAlertToolStripButton.Tag.ToString() <> "1" Then
             For Each LogInfo In logInfoList
-                If LogInfo.CallAction IsNot Nothing AndAlso LogInfo.CallAction.NoticePopup = True Then
+                If LogInfo.CallAction IsNot Nothing AndAlso LogInfo.CallAction.AlertDialog = True Then
                     L3.Util.ScreenSaverCancel()
                     WakeupWindow(_DOLProcess)
                     ' One dialog collects lines until it is clicked. The click handler then drops
@@ -411,6 +411,11 @@ Public Class ControlBarForm
 
     Private Sub WindowSelectorButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WindowSelectorButton.Click
         formHandleThread.SendMessage("LogWindowSelectForm.Show", Nothing)
+    End Sub
+
+    Private Sub OpenConfigToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenConfigToolStripButton.Click
+        ' The settings screen runs on its own thread; this only sends it a message.
+        TaskTrayHandler.ConfigFormShow()
     End Sub
 
     Private Sub ToFrontButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToFrontButton.Click

@@ -145,6 +145,13 @@ Public Class GhostBorderForm
         End If
     End Sub
 
+    Private Sub TitlePanel_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If (e.Button And Windows.Forms.MouseButtons.Left) = Windows.Forms.MouseButtons.Left Then
+            ' つかんだ位置を覚えておく (MouseMoveで移動量を求める)
+            mousePoint = New Point(e.X, e.Y)
+        End If
+    End Sub
+
     Private Sub TitlePanel_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TitlePanel.MouseMove
         If (e.Button And Windows.Forms.MouseButtons.Left) = Windows.Forms.MouseButtons.Left Then
             ' Moves the window by the cursor's offset from the grab point in mousePoint. Down at

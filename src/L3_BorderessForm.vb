@@ -175,6 +175,24 @@ Public Class L3_BorderessForm
         g.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' タイトルバーの矩形を求める。ボーダーの内側で、TitleBarDocの辺に沿ってTitleBarWidthの太さを取る。
+    ''' </summary>
+    Private Sub CalcLayout()
+        Dim w As Integer = Me.ClientSize.Width - BorderWidth * 2
+        Dim h As Integer = Me.ClientSize.Height - BorderWidth * 2
+        Select Case TitleBarDoc
+            Case eTitleBarDock.Top
+                _titleBarRect = New Rectangle(BorderWidth, BorderWidth, w, TitleBarWidth)
+            Case eTitleBarDock.Left
+                _titleBarRect = New Rectangle(BorderWidth, BorderWidth, TitleBarWidth, h)
+            Case eTitleBarDock.Bottom
+                _titleBarRect = New Rectangle(BorderWidth, BorderWidth + h - TitleBarWidth, w, TitleBarWidth)
+            Case eTitleBarDock.Right
+                _titleBarRect = New Rectangle(BorderWidth + w - TitleBarWidth, BorderWidth, TitleBarWidth, h)
+        End Select
+    End Sub
+
     Enum eTitleBarDock
         Top
         Left

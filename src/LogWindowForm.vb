@@ -77,7 +77,7 @@ Partial Public Class LogWindowForm
     Private WithEvents _OpacityForm As OpacityForm
     Private WithEvents _GhostBorderForm As GhostBorderForm
     Private WithEvents _BGColorForm As BGColorForm
-    Private _prevLogSourceLine As String = ""
+    Private _prevLogSourceLine As New Dictionary(Of String, String)
     Private _formCloseFlag As Boolean
 
     Private _windowNo As Integer = 0
@@ -412,6 +412,9 @@ Partial Public Class LogWindowForm
         textbox.BorderStyle = CC_RichTextBox_Base.BorderStyle
         textbox.ContextMenu = CC_RichTextBox_Base.ContextMenu
         textbox.Dock = CC_RichTextBox_Base.Dock
+        ' Mono docks only visible controls, so the hidden new box starts at the base's size
+        ' rather than its own small default, where every line would wrap.
+        textbox.Size = CC_RichTextBox_Base.Size
         textbox.Font = CC_RichTextBox_Base.Font
         textbox.HideSelection = CC_RichTextBox_Base.HideSelection
         textbox.ReadOnly = CC_RichTextBox_Base.ReadOnly
@@ -586,7 +589,7 @@ Partial Public Class LogWindowForm
 
     Private Sub AppendLog(ByVal key As String, ByVal loginfo As JALMERIX.DOL.LogInfo)
         '-----------------------------------------------------------------------------------------------------
-        ' 同じログを2度連続しては書かないように制御を加えた
+        ' 同じログを2度連続しては書かないように制御を加えた (直前のログはタブごと)
         ' LogInfoを渡されることで、ハンギングテキストを有効にした
         '-----------------------------------------------------------------------------------------------------
         Dim flaggedLogSourceLine As String = loginfo.LineText
@@ -594,9 +597,11 @@ Partial Public Class LogWindowForm
         Dim leftPart As String = loginfo.LeftPart
         Dim rtbRightPart As String = loginfo.Message
 
-        If Me.SameLogIgnoreToggleButton.Checked AndAlso Me._prevLogSourceLine = flaggedAliasName & ":" & flaggedLogSourceLine Then Return
+        Dim prevLogSourceLine As String = Nothing
+        Me._prevLogSourceLine.TryGetValue(key, prevLogSourceLine)
+        If Me.SameLogIgnoreToggleButton.Checked AndAlso prevLogSourceLine = flaggedAliasName & ":" & flaggedLogSourceLine Then Return
 
-        Me._prevLogSourceLine = flaggedAliasName & ":" & flaggedLogSourceLine
+        Me._prevLogSourceLine(key) = flaggedAliasName & ":" & flaggedLogSourceLine
 
         Dim isBold As Boolean = False
         If loginfo.CallAction IsNot Nothing Then isBold = loginfo.CallAction.LogIsBold

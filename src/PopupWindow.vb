@@ -394,6 +394,13 @@ Public Class PopupWindow
         Me.Visible = False
     End Sub
 
+    Private Sub ControlPanel_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If (e.Button And Windows.Forms.MouseButtons.Left) = MouseButtons.Left Then
+            ' つかんだ位置を覚えておく (MouseMoveで移動量を求める)
+            Me.mousePoint = New Point(e.X, e.Y)
+        End If
+    End Sub
+
     Private Sub ControlPanel_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ControlPanel.MouseMove
         ' Only Left changes, so dragging moves the window sideways, directly on the base form.
         If (e.Button And Windows.Forms.MouseButtons.Left) = MouseButtons.Left Then
