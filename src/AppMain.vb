@@ -49,15 +49,6 @@ Friend Module AppMain
             Application.Run()
 
             '終了
-            _LogWatchThread.WatchStop()
-            For Each logHandleThread As DOL.LogHandleThread In GlobalVar.LogHandleContainers.Values
-                If logHandleThread IsNot Nothing Then
-                    logHandleThread.Dispose()
-                End If
-            Next
-            If GlobalVar.ConfigForm IsNot Nothing AndAlso GlobalVar.ConfigForm.IsDisposed = False Then
-                GlobalVar.ConfigForm.Invoke(New MethodInvoker(AddressOf GlobalVar.ConfigForm.Close))
-            End If
             _TaskTrayHandler.Finalize()
             L3.Logger.Log(LogLevels.Method, "End")
             mutex.ReleaseMutex()
@@ -65,6 +56,17 @@ Friend Module AppMain
     End Sub
 
     Private Sub TaskTrayHandler_ExitMenuItem_Clicked(ByVal sender As Object, ByVal e As EventArgs) Handles _TaskTrayHandler.ExitMenuItem_Clicked
+        ' Each log's forms only hide on FormClosing until their "Dispose" message, so they are
+        ' disposed before Application.Exit closes the open forms.
+        _LogWatchThread.WatchStop()
+        For Each logHandleThread As DOL.LogHandleThread In GlobalVar.LogHandleContainers.Values
+            If logHandleThread IsNot Nothing Then
+                logHandleThread.Dispose()
+            End If
+        Next
+        If GlobalVar.ConfigForm IsNot Nothing AndAlso GlobalVar.ConfigForm.IsDisposed = False Then
+            GlobalVar.ConfigForm.Invoke(New MethodInvoker(AddressOf GlobalVar.ConfigForm.Close))
+        End If
         Application.Exit()
     End Sub
 End Module

@@ -398,6 +398,17 @@ Partial Public Class LogWindowForm
 
     End Sub
 
+    ''' <summary>
+    ''' CTRL+F は 探 と同じく検索バーの表示を切り替える
+    ''' </summary>
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
+        If keyData = (Keys.Control Or Keys.F) Then
+            Me.UC_RichTextBoxSearchPanel1.VisibleToggle()
+            Return True
+        End If
+        Return MyBase.ProcessCmdKey(msg, keyData)
+    End Function
+
 #End Region
 
 #Region " RichTextBox操作 "

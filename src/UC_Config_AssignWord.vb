@@ -158,9 +158,9 @@ Partial Class UC_Config_AssignWord
         Dim assignWord As New UC_Config_AssignWord.AssignWord
         assignWord.Name = ReplaceWordTextbox.Text.Trim()
         assignWord.Values = New List(Of String)
-        ' Splitting on CR alone leaves each following LF at the start of the next piece, and Trim
-        ' strips it. So "a\r\nb" gives "a" and "b"; blank lines are dropped.
-        For Each value As String In PatternTextbox.Text.Split(New Char() {CChar(vbCrLf)})
+        ' Lines end in CRLF on Windows and in LF alone under Mono; a CRLF leaves an empty piece
+        ' between CR and LF. So "a\r\nb" and "a\nb" give "a" and "b"; blank lines are dropped.
+        For Each value As String In PatternTextbox.Text.Split(New Char() {CChar(vbCr), CChar(vbLf)})
             value = value.Trim()
             If value.Length > 0 Then assignWord.Values.Add(value)
         Next
@@ -177,7 +177,7 @@ Partial Class UC_Config_AssignWord
         Dim values As New List(Of String)
         ' Must split and trim the same way as GetEditPanel, so the values checked match the values
         ' saved.
-        For Each value As String In PatternTextbox.Text.Split(New Char() {CChar(vbCrLf)})
+        For Each value As String In PatternTextbox.Text.Split(New Char() {CChar(vbCr), CChar(vbLf)})
             value = value.Trim()
             If value.Length > 0 Then values.Add(value)
         Next

@@ -317,7 +317,7 @@ Public Class UC_Config_Keyword
 
     End Sub
 
-    Private Sub MatchLeftRadioButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MatchLeftRadioButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MessageMatchTypeComboBox.SelectedIndexChanged
         If MessageMatchTypeComboBox.SelectedIndex = MESSAGE_MATCH_INDEX_REGEX Then
             WildCardCheckBox.Checked = False
             WildCardCheckBox.Enabled = False

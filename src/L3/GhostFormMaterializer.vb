@@ -191,7 +191,8 @@ Namespace L3
         ''' crossed, then checks that the crossing point lies on that edge. Example: from (150,80)
         ''' to (170,120) with Top 100 gives r = 20 / 40 = 0.5 and x = 150 + 20 * 0.5 = 160; inside
         ''' Left to Right, that is Top. Only the first hit in the order Top, Bottom, Left, Right is
-        ''' returned, and each edge counts only for inward motion.
+        ''' returned, and each edge counts only for inward motion. An edge line the pointer moved
+        ''' along is not the one it crossed.
         ''' </summary>
         Private Function GetMousePassedBorder(ByVal moveStart As Point,
                                               ByVal moveEnd As Point,
@@ -204,7 +205,7 @@ Namespace L3
             Dim top As Integer = form.Top
             Dim bottom As Integer = top
             'Top
-            If moveStart.Y <= top And top <= moveEnd.Y Then
+            If moveStart.Y <= top And top <= moveEnd.Y And moveStart.Y <> moveEnd.Y Then
                 Dim h As Integer = moveEnd.Y - moveStart.Y
                 Dim p As Integer = top - moveStart.Y
                 Dim r As Double = CDbl(p) / h
@@ -219,7 +220,7 @@ Namespace L3
             right = form.Left + form.Width
             top = form.Top + form.Height
             bottom = form.Top + form.Height
-            If moveEnd.Y <= top And top <= moveStart.Y Then
+            If moveEnd.Y <= top And top <= moveStart.Y And moveStart.Y <> moveEnd.Y Then
                 Dim h As Integer = moveEnd.Y - moveStart.Y
                 Dim p As Integer = top - moveStart.Y
                 Dim r As Double = CDbl(p) / h
@@ -234,7 +235,7 @@ Namespace L3
             bottom = form.Top + form.Height
             left = form.Left
             right = form.Left
-            If moveStart.X <= left And left <= moveEnd.X Then
+            If moveStart.X <= left And left <= moveEnd.X And moveStart.X <> moveEnd.X Then
                 Dim w As Integer = moveEnd.X - moveStart.X
                 Dim p As Integer = left - moveStart.X
                 Dim r As Double = CDbl(p) / w
@@ -249,7 +250,7 @@ Namespace L3
             bottom = form.Top + form.Height
             left = form.Left + form.Width
             right = form.Left + form.Width
-            If moveEnd.X <= left And left <= moveStart.X Then
+            If moveEnd.X <= left And left <= moveStart.X And moveStart.X <> moveEnd.X Then
                 Dim w As Integer = moveEnd.X - moveStart.X
                 Dim p As Integer = left - moveStart.X
                 Dim r As Double = CDbl(p) / w

@@ -104,6 +104,28 @@ Public Class ConfigTests
     End Sub
 
     <Fact>
+    Public Sub EditPanels_TakeWhatTheUserTyped()
+        ' 正規表現 clears and locks the wildcard box.
+        Dim keywordTab As New UC_Config_Keyword
+        keywordTab.WildCardCheckBox.Checked = True
+        keywordTab.MessageMatchTypeComboBox.SelectedIndex = 2
+        Assert.False(keywordTab.WildCardCheckBox.Checked)
+        Assert.False(keywordTab.WildCardCheckBox.Enabled)
+
+        ' A variable's values, one a line; Mono's TextBox ends lines with LF alone.
+        Dim settings As New Config.ConfigInfo
+        settings.Load()
+        Dim wordTab As New UC_Config_AssignWord
+        wordTab.Initialize(settings)
+        wordTab.AppendButton.PerformClick()
+        wordTab.ReplaceWordTextbox.Text = "port"
+        wordTab.PatternTextbox.Text = "Lisbon" & vbLf & "Seville" & vbCrLf & "Porto"
+        wordTab.RegistButton.PerformClick()
+        wordTab.ApplyTempConfig(settings)
+        Assert.Equal({"Lisbon", "Seville", "Porto"}, settings.AssignWords.Values("port"))
+    End Sub
+
+    <Fact>
     Public Sub KeywordRuleCallsTheLinesItShouldAndNoOthers()
         Dim settings = LoadedConfig(
             Sub(c)

@@ -194,6 +194,25 @@ Public Class FormsTests
                                            End Function)
         Dim text As String = TabText(w)
         Assert.Equal({text.IndexOf("kiwi"), text.LastIndexOf("kiwi"), text.IndexOf("kiwi")}, found)
+
+        ' CTRL+F toggles the panel as 探 does.
+        Dim processCmdKey As MethodInfo = GetType(LogWindowForm).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim ctrlF = Function() OnForm(w, Function()
+                                             processCmdKey.Invoke(w, {New Message(), Keys.Control Or Keys.F})
+                                             Return panel.Visible
+                                         End Function)
+        Assert.False(ctrlF())
+        Assert.True(ctrlF())
+    End Sub
+
+    <Fact>
+    Public Sub Ghost_PointerAlongAnEdgeLine_EntersThroughTheEdgeItCrossed()
+        Dim w As LogWindowForm = SendAndShowAll(Batch("#ffffff|Alice>ghost"))
+        Dim ghost As Object = Member(w, "GhostFormMaterializer")
+        Dim passed As MethodInfo = ghost.GetType().GetMethod("GetMousePassedBorder", BindingFlags.NonPublic Or BindingFlags.Instance)
+        ' Along the top row from left of the window into it: the left edge.
+        Dim crossed As Object = OnForm(w, Function() passed.Invoke(ghost, {New Drawing.Point(w.Left - 10, w.Top), New Drawing.Point(w.Left + 10, w.Top), w}))
+        Assert.Equal("Left", crossed.ToString())
     End Sub
 
     <Fact>

@@ -35,16 +35,7 @@ Public Class StartTests
         Dim handler As DOL.LogHandleThread = Nothing
         Try
             WriteLog(logPath, New List(Of String) From {HtmlLine("ffffff", "Alice>hello")})
-            ' The watcher keys the handler by the file's full name.
-            WaitFor("the log's handler", Function()
-                                             handler = GlobalVar.LogHandleContainers.Values.FirstOrDefault(Function(h) h IsNot Nothing)
-                                             Return handler IsNot Nothing
-                                         End Function)
-
-            Dim bar As ControlBarForm = ControlBar(handler)
-            WaitFor("the control bar", Function() OnForm(bar, Function() bar.Visible))
-            Dim window As LogWindowForm = LogWindow(handler)
-            WaitFor("the log window's line", Function() AllTabText(window).Contains("hello"))
+            handler = WaitForLogForms("hello")
         Finally
             watcher.WatchStop()
             If handler IsNot Nothing Then handler.Dispose()
@@ -53,5 +44,56 @@ Public Class StartTests
             File.Delete(Path.Combine(Define.Path.ChatSaveDir, fileName.Substring(0, 6), fileName))
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Mono posts Application.Exit's quit message to a window of the first thread that used
+    ''' Windows Forms, as the main thread is in the program; so Main runs in a domain of its own.
+    ''' </summary>
+    <Fact>
+    Public Sub TrayExit_WithALogOpen_EndsMain()
+        Dim domain As AppDomain = AppDomain.CreateDomain("start", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        Try
+            Assert.True(CType(domain.CreateInstanceAndUnwrap(GetType(TrayExitRun).Assembly.FullName, GetType(TrayExitRun).FullName), TrayExitRun).Run())
+        Finally
+            AppDomain.Unload(domain)
+        End Try
+    End Sub
+
+End Class
+
+Public Class TrayExitRun
+    Inherits MarshalByRefObject
+
+    ''' <summary>Whether Main returned.</summary>
+    Public Function Run() As Boolean
+        ' The tray menu's click comes through the main thread's message loop.
+        Dim mainLoop As Control = Nothing
+        Dim start As New Thread(Sub()
+                                    Dim onMain As New Control
+                                    Dim handle As IntPtr = onMain.Handle
+                                    mainLoop = onMain
+                                    AppMain.Main()
+                                End Sub)
+        start.SetApartmentState(ApartmentState.STA)
+        start.Start()
+        WaitFor("the main thread", Function() mainLoop IsNot Nothing)
+        ' The loop runs once the watcher has started.
+        mainLoop.Invoke(New MethodInvoker(Sub()
+                                          End Sub))
+
+        Directory.CreateDirectory(Define.Path.DolLogDir)
+        Dim fileName As String = Date.Now.ToString("yyyyMMddHHmmss") & ".html"
+        Dim logPath As String = Path.Combine(Define.Path.DolLogDir, fileName)
+        Try
+            WriteLog(logPath, New List(Of String) From {HtmlLine("ffffff", "Alice>bye")})
+            WaitForLogForms("bye")
+            Dim exitItem As MenuItem = CType(GetType(TaskTrayHandler).GetProperty("_ExitMenuItem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(GlobalVar.TaskTrayHandler, Nothing), MenuItem)
+            mainLoop.BeginInvoke(New MethodInvoker(AddressOf exitItem.PerformClick))
+            Return start.Join(10000)
+        Finally
+            File.Delete(logPath)
+            File.Delete(Path.Combine(Define.Path.ChatSaveDir, fileName.Substring(0, 6), fileName))
+        End Try
+    End Function
 
 End Class

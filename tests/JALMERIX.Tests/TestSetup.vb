@@ -49,6 +49,24 @@ Friend Module TestSetup
         Return CType(Field(Field(handler, "_formHandleThread"), "_LogWindowForms"), Dictionary(Of String, LogWindowForm))("1")
     End Function
 
+    ''' <summary>
+    ''' Waits until the watcher's handler of a new log shows its control bar and the line in its log
+    ''' window.
+    ''' </summary>
+    Friend Function WaitForLogForms(ByVal text As String) As LogHandleThread
+        Dim handler As LogHandleThread = Nothing
+        ' The watcher keys the handler by the file's full name.
+        WaitFor("the log's handler", Function()
+                                         handler = GlobalVar.LogHandleContainers.Values.FirstOrDefault(Function(h) h IsNot Nothing)
+                                         Return handler IsNot Nothing
+                                     End Function)
+        Dim bar As ControlBarForm = ControlBar(handler)
+        WaitFor("the control bar", Function() OnForm(bar, Function() bar.Visible))
+        Dim window As LogWindowForm = LogWindow(handler)
+        WaitFor("the log window's line", Function() AllTabText(window).Contains(text))
+        Return handler
+    End Function
+
     Friend Function AllTabText(ByVal window As LogWindowForm) As String
         Return OnForm(window, Function()
                                   Dim tabs = CType(Field(window, "_TextBoxList"), Dictionary(Of String, CC_RichTextBox))
