@@ -115,8 +115,10 @@ Friend Class LogHandleThread
     Friend Sub LogRecvProcedure(LogLines As LogLines)
 
         ' Queued before the async run starts, so a run already in progress can also pick up these
-        ' lines.
-        _logLinesQueue.Enqueue(LogLines)
+        ' lines. The queue is shared with the pool threads, so it is used under its lock.
+        SyncLock _logLinesQueue
+            _logLinesQueue.Enqueue(LogLines)
+        End SyncLock
 
         ' ログ取得時の処理を行う、デリゲート
         RecvLogHandleAsync()
@@ -147,59 +149,69 @@ Friend Class LogHandleThread
         '----------
         ' 先行で実行中のスレッドが存在の場合抜ける
         ' この仕組なんか微妙orz
-        If _isRecvBusy Then
-            ' The queued lines are not lost: the running pass sees this flag and runs again after
-            ' it finishes.
-            _isRecvDetectionInRecvBusy = True
-            Exit Sub
-        End If
-        _isRecvBusy = True
+        ' The check and the set are made under the queue's lock, so only one pass runs at a time.
+        SyncLock _logLinesQueue
+            If _isRecvBusy Then
+                ' The queued lines are not lost: the running pass sees this flag and runs again
+                ' after it finishes.
+                _isRecvDetectionInRecvBusy = True
+                Exit Sub
+            End If
+            _isRecvBusy = True
+        End SyncLock
+        Try
 
-        '----------
-        ' ビジーの場合は溜まっていたログを全て処理する
-        '----------
+            '----------
+            ' ビジーの場合は溜まっていたログを全て処理する
+            '----------
 
-        ' 初回起動時だけ、ヘッダとフッタを取得してログに書き込む
-        If _isFirstLogRead Then
-            ' The header and footer are copied from the reader only once, on the first pass.
-            _isFirstLogRead = False
-            _logWritter.HeaderLines = _logReader.HeaderLines
-            _logWritter.FooterLines = _logReader.FooterLines
-        End If
+            ' 初回起動時だけ、ヘッダとフッタを取得してログに書き込む
+            If _isFirstLogRead Then
+                ' The header and footer are copied from the reader only once, on the first pass.
+                _isFirstLogRead = False
+                _logWritter.HeaderLines = _logReader.HeaderLines
+                _logWritter.FooterLines = _logReader.FooterLines
+            End If
 
-        '----------
-        ' キューに積まれている処理を全て取得
-        '----------
-        Dim logLinesList As New List(Of LogLines)
-        ' One pass takes every batch queued so far, so several read events can be handled
-        ' together.
-        Do While _logLinesQueue.Count > 0
-            logLinesList.Add(_logLinesQueue.Dequeue)
-        Loop
-
-
-        '----------
-        ' DOLと接続
-        '----------
-        If (_process Is Nothing) Then
-            ' Linking is retried on each pass until a client process is found.
-            JoinToDOLProcess()
-        End If
+            '----------
+            ' キューに積まれている処理を全て取得
+            '----------
+            Dim logLinesList As New List(Of LogLines)
+            ' One pass takes every batch queued so far, so several read events can be handled
+            ' together.
+            SyncLock _logLinesQueue
+                Do While _logLinesQueue.Count > 0
+                    logLinesList.Add(_logLinesQueue.Dequeue)
+                Loop
+            End SyncLock
 
 
-        '
-        ' 急がないもの
-        '
-        ' スナップショット作るなどして取り敢えず非同期でやっておいてよい
-        '
-        RecvLog_Save(logLinesList)
-        ' Order matters. Lines are saved raw first, then analysed, which sets the action, filter
-        ' and colour data, and only then sent to the forms, which see those flags.
-        RecvLog_Analyze(logLinesList)
-        RecvLog_FormDisp(logLinesList)
+            '----------
+            ' DOLと接続
+            '----------
+            If (_process Is Nothing) Then
+                ' Linking is retried on each pass until a client process is found.
+                JoinToDOLProcess()
+            End If
 
 
-        _isRecvBusy = False
+            '
+            ' 急がないもの
+            '
+            ' スナップショット作るなどして取り敢えず非同期でやっておいてよい
+            '
+            RecvLog_Save(logLinesList)
+            ' Order matters. Lines are saved raw first, then analysed, which sets the action, filter
+            ' and colour data, and only then sent to the forms, which see those flags.
+            RecvLog_Analyze(logLinesList)
+            RecvLog_FormDisp(logLinesList)
+
+        Finally
+            ' Cleared even when a step throws, so later lines are still handled.
+            SyncLock _logLinesQueue
+                _isRecvBusy = False
+            End SyncLock
+        End Try
 
         '----------
         ' ビジーで検知した場合は再帰的に実行

@@ -62,30 +62,36 @@ Class LogReader
 
     Private Sub ReadFirst()
         _IsBusy = True
-        Dim dt As DateTime = Date.Now
-        Dim appendLines As List(Of String)
-        Dim readLines As List(Of String)
-        ' Reading the saved file first fills the header and footer and sets _readLogCount, so the
-        ' game log read below skips the lines already saved.
-        If System.IO.File.Exists(_saveFilePath) Then
-            readLines = ReadAppendedLog(_saveFilePath, True)
-            RaiseReadComplated(Date.MinValue, readLines, True, True)
-        End If
+        Try
+            Dim dt As DateTime = Date.Now
+            Dim appendLines As List(Of String)
+            Dim readLines As List(Of String)
+            ' Reading the saved file first fills the header and footer and sets _readLogCount, so the
+            ' game log read below skips the lines already saved.
+            If System.IO.File.Exists(_saveFilePath) Then
+                readLines = ReadAppendedLog(_saveFilePath, True)
+                RaiseReadComplated(Date.MinValue, readLines, True, True)
+            End If
 
-        readLines = ReadAppendedLog(_logFilePath, False)
-        ' The last existing line is held back and raised after the monitoring-start notice with
-        ' the current time, so only that line counts as live. The rest go out as first-read
-        ' backlog with Date.MinValue. An empty log raises nothing.
-        If readLines.Count > 0 Then
-            Dim strAppendLine As String = LogHandleThread.CreateOriginalLog("*** ログ監視開始")
-            appendLines = New List(Of String)
-            appendLines.Add(strAppendLine)
-            appendLines.Add(readLines(readLines.Count - 1))
-            readLines.RemoveAt(readLines.Count - 1)
-            RaiseReadComplated(Date.MinValue, readLines, False, True)
-            RaiseReadComplated(dt, appendLines, False, False)
-        End If
-        _IsBusy = False
+            readLines = ReadAppendedLog(_logFilePath, False)
+            ' The last existing line is held back and raised after the monitoring-start notice with
+            ' the current time, so only that line counts as live. The rest go out as first-read
+            ' backlog with Date.MinValue. An empty log raises nothing.
+            If readLines.Count > 0 Then
+                Dim strAppendLine As String = LogHandleThread.CreateOriginalLog("*** ログ監視開始")
+                appendLines = New List(Of String)
+                appendLines.Add(strAppendLine)
+                appendLines.Add(readLines(readLines.Count - 1))
+                readLines.RemoveAt(readLines.Count - 1)
+                RaiseReadComplated(Date.MinValue, readLines, False, True)
+                RaiseReadComplated(dt, appendLines, False, False)
+            End If
+        Finally
+            ' Cleared even when the read throws, so later reads still run.
+            SyncLock Me
+                _IsBusy = False
+            End SyncLock
+        End Try
         ' A Read that arrived while busy was only flagged, so run one catch-up read now. Several
         ' such calls collapse into one.
         If _IsDetectionInBusy = True Then
@@ -95,17 +101,25 @@ Class LogReader
     End Sub
     Private Sub ReadEvery()
         ' Re-entry while a read is running only sets the flag. The running read repeats once when
-        ' it finishes.
-        If _IsBusy = True Then
-            _IsDetectionInBusy = True
-            Exit Sub
-        End If
-        _IsBusy = True
-        Dim dt As DateTime = Date.Now
-        Dim readLines As List(Of String) = ReadAppendedLog(_logFilePath, False)
+        ' it finishes. Read events come on pool threads, so the flag is checked and set under a lock.
+        SyncLock Me
+            If _IsBusy = True Then
+                _IsDetectionInBusy = True
+                Exit Sub
+            End If
+            _IsBusy = True
+        End SyncLock
+        Try
+            Dim dt As DateTime = Date.Now
+            Dim readLines As List(Of String) = ReadAppendedLog(_logFilePath, False)
 
-        RaiseReadComplated(dt, readLines, False, False)
-        _IsBusy = False
+            RaiseReadComplated(dt, readLines, False, False)
+        Finally
+            ' Cleared even when the read throws, so later reads still run.
+            SyncLock Me
+                _IsBusy = False
+            End SyncLock
+        End Try
         If _IsDetectionInBusy = True Then
             _IsDetectionInBusy = False
             ReadEvery()
