@@ -51,7 +51,7 @@ Namespace DOL
             'Remove Footer
             Dim LineRight As String = Right(line, 11).ToUpper()
             If LineRight = "</FONT><BR>" Then
-                line = line.Replace("</FONT><BR>", "")
+                line = line.Substring(0, line.Length - 11)
             End If
 
             ' Runs after footer removal, so only line breaks inside the message become CRLF.
@@ -183,7 +183,7 @@ Namespace DOL
             Dim isMatchFinished As Boolean = False
             If isMatchFinished = False Then
                 'NPC話す
-                r = New Regex("^(.+)? >>( *)?：")
+                r = New Regex("^(.+?)? >>( *)?：")
                 m = r.Match(line)
                 If m.Success Then
                     isMatchFinished = True
@@ -195,7 +195,7 @@ Namespace DOL
 
             If isMatchFinished = False Then
                 'プレイヤー話す
-                r = New Regex("^>> (.+)?：")
+                r = New Regex("^>> (.+?)?：")
                 m = r.Match(line)
                 If m.Success Then
                     isMatchFinished = True
@@ -207,7 +207,7 @@ Namespace DOL
 
             If isMatchFinished = False Then
                 'プレイヤー囁く？
-                r = New Regex("^(.+)?：")
+                r = New Regex("^(.+?)?：")
                 m = r.Match(line)
                 If m.Success Then
                     isMatchFinished = True
@@ -263,8 +263,8 @@ Namespace DOL
             Dim result As String = String.Empty
             Dim byteCount As Integer = GetByteCount(target)
 
-            Dim rightPadding As Integer = TarkerLength - byteCount
-            ' Names of 16 bytes or more come back unchanged, never cut.
+            Dim rightPadding As Integer = CInt(byteLength) - byteCount
+            ' Names of byteLength bytes or more come back unchanged, never cut.
             If 0 >= rightPadding Then
                 Return target
             Else

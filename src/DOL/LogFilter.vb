@@ -377,7 +377,7 @@ Public Class LogFilter
             End If
         End If
         If dataLogType = EnumLogType.All Then
-            Dim reg As New System.Text.RegularExpressions.Regex("^>> (.+)?>")
+            Dim reg As New System.Text.RegularExpressions.Regex("^>> (.+?)? ?>")
             Dim m As System.Text.RegularExpressions.Match = reg.Match(source)
             If m.Success Then
                 Dim s As String = m.Value

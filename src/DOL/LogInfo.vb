@@ -106,15 +106,16 @@ Namespace DOL
 
     Friend Function CreateLogLineHtml() As String
       Dim format As String = "<FONT color=""{0}"">{1}</FONT><BR>"
+      ' The text is encoded again (&amp; first) so that HTMLDecode gives back the same Message.
       Dim html As String = _
-         String.Format(format, Me.RGB, Me.Message)
+         String.Format(format, Me.RGB, Me.Message.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;"))
       Return html
     End Function
 
     Friend Function CreateLogLineHtmlDT() As String
       Dim format As String = "<FONT color=""{0}"">[{2}] {1}</FONT><BR>"
       Dim html As String = _
-         String.Format(format, Me.RGB, Me.Message, Me.LogDateTime)
+         String.Format(format, Me.RGB, Me.Message.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;"), Me.LogDateTime)
       Return html
     End Function
 
@@ -261,8 +262,8 @@ Namespace DOL
 
       Found = False
       If Not Found Then
-        ' (.+) is greedy, so the split falls at the last "：" in the line.
-        rx = New Regex("^(.+)? >>( *)?：")
+        ' (.+?) is lazy, so the split falls at the first "："; the message may hold more.
+        rx = New Regex("^(.+?)? >>( *)?：")
         result = rx.Match(s)
         If result.Success Then
           Found = True
@@ -272,7 +273,7 @@ Namespace DOL
         End If
       End If
       If Not Found Then
-        rx = New Regex("^>> (.+)?：")
+        rx = New Regex("^>> (.+?)?：")
         result = rx.Match(s)
         If result.Success Then
           Found = True
@@ -282,7 +283,7 @@ Namespace DOL
         End If
       End If
       If Not Found Then
-        rx = New Regex("^(.+)?：")
+        rx = New Regex("^(.+?)?：")
         result = rx.Match(s)
         If result.Success Then
           Found = True
