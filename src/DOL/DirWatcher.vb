@@ -30,7 +30,7 @@ Namespace DOL
                     Else
                         .Filter = "*.html"
                     End If
-                    .NotifyFilter = NotifyFilters.Size Or NotifyFilters.LastWrite Or NotifyFilters.CreationTime
+                    .NotifyFilter = NotifyFilters.FileName Or NotifyFilters.Size Or NotifyFilters.LastWrite Or NotifyFilters.CreationTime
                     AddHandler .Changed, AddressOf Watcher_Changed
                     ' Created and Changed share one handler that tells them apart by ChangeType;
                     ' renames and deletes are not subscribed.

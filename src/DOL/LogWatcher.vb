@@ -146,13 +146,14 @@ Namespace DOL
             End If
 
             ' Tester files have no footer; once set, the count stays 0 for this watcher.
-            If GlobalVar.IsDebugMode AndAlso Path.GetFileName(_logFilePath).Substring(0, 12) = "JALMERIX_Tester" Then
+            If GlobalVar.IsDebugMode AndAlso Path.GetFileName(_logFilePath).StartsWith("JALMERIX_Tester") Then
                 _footerLineCount = 0
             End If
             ' Example: 5 header, 10 body and 2 footer lines with 7 already loaded give 17 -
             ' (5+7+2) = 3 new lines from index 12, and the loaded count becomes 10. Fewer lines
-            ' than header, loaded and footer together make GetRange throw.
+            ' than header, loaded and footer together (a file still being written) give nothing yet.
             Dim maxLineNumber As Integer = lines.Count - (_headerLineCount + _loadedLineCount + _footerLineCount)
+            If maxLineNumber < 0 Then Return Nothing
             lines = lines.GetRange(_headerLineCount + _loadedLineCount, maxLineNumber)
             _loadedLineCount += lines.Count
             '次回用
