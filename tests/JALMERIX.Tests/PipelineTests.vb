@@ -145,14 +145,20 @@ Public Class PipelineTests
         Dim logPath As String = Path.Combine(logDir, fileName)
         Dim savePath As String = Path.Combine(Define.Path.ChatSaveDir, Date.Now.ToString("yyyyMM"), fileName)
         Dim lines As New List(Of String)
-        WriteLog(logPath, lines)
 
         Dim handler As LogHandleThread = Nothing
         Try
-            ' Started as the watcher does on a new file, then told of each growth.
+            ' Started as the watcher does on a new file, then told of each growth. A first read
+            ' that fails (the log not there yet) and a pass that fails (the save file blocked by a
+            ' folder) leave the later reads and passes working.
             handler = New LogHandleThread(logPath, 1)
             GlobalVar.LogHandleContainers.Add(logPath, handler)
+            Assert.ThrowsAny(Of IOException)(Sub() handler.LogDetectProcedure())
+            WriteLog(logPath, lines)
+            Directory.CreateDirectory(savePath)
             handler.LogDetectProcedure()
+            WaitFor("the failed pass", Function() CType(Field(handler, "_logLinesQueue"), Queue(Of LogLines)).Count = 0 AndAlso Not CBool(Field(handler, "_isRecvBusy")))
+            Directory.Delete(savePath)
             Dim window As LogWindowForm = LogWindow(handler)
             Dim bar As ControlBarForm = ControlBar(handler)
             Dim grow = Sub(rgb As String, text As String)
@@ -163,6 +169,11 @@ Public Class PipelineTests
 
             grow("ffffff", "Alice>hello")
             WaitFor("the All tab", Function() AllTabText(window).Contains("hello"))
+            ' So does a read that fails (the log briefly gone).
+            File.Move(logPath, logPath & "~")
+            Assert.ThrowsAny(Of IOException)(Sub() handler.LogDetectProcedure())
+            File.Move(logPath & "~", logPath)
+            grow("ffffff", "Carol>time：noon")
             grow("f2f279", "Bob >>>psst")
             grow("f2f279", ">> Bob>hi back")
             ' Storm and tarot start the control bar's timers; the game's tarot end clears its own.
@@ -176,6 +187,10 @@ Public Class PipelineTests
             WaitFor("the logout line", Function() AllTabText(window).Contains("*** ログアウト"))
 
             Assert.Contains("嵐が来ました", AllTabText(window))
+            ' The line's menu splits at the first "：" after the talker.
+            Dim shown As String = AllTabText(window).Split(ControlChars.Cr, ControlChars.Lf).Single(Function(l) l.Contains("noon"))
+            Dim picked As LogInfo = LogInfo.LogSplitForContextMenu(shown, Color.White)
+            Assert.Equal({"Carol", "time：noon"}, {picked.Talker, picked.Message})
             ' Both tells wait in the partner's tab, and each colour gets a tab button.
             Assert.Equal(2, OnForm(window, Function() CType(Field(window, "_PoolLog"), Dictionary(Of String, List(Of LogInfo)))("Tell:Bob").Count))
             Assert.True(OnForm(window, Function() window.LogTellLinkButton.Enabled))
@@ -196,10 +211,14 @@ Public Class PipelineTests
             Assert.True(reads(0).IsFromSaveFile)
             Assert.Equal(Regex.Matches(saved, "<FONT").Count, reads(0).Lines.Count)
             Assert.Contains(reads(0).Lines, Function(l) l.Message = "*** ログアウト")
+            ' A generated line's text comes back the same from the HTML it is written as.
+            Dim generated As String = "a &lt; b < c & d"
+            Assert.Equal(generated, New LogLines(Date.Now, New List(Of String) From {LogHandleThread.CreateOriginalLog(generated)}, False, False).Lines(0).Message)
             Assert.Empty(reads.Skip(1).SelectMany(Function(r) r.Lines))
         Finally
             If handler IsNot Nothing Then handler.Dispose()
             GlobalVar.AssignedFormConfigNo.Clear()
+            If Directory.Exists(savePath) Then Directory.Delete(savePath)
             File.Delete(savePath)
             Directory.Delete(logDir, True)
         End Try
