@@ -288,15 +288,19 @@ Partial Friend Class FormHandleThread
         If Me._LogWindowForms.ContainsKey(CStr(windowNo)) Then Exit Sub
 
         Dim thread As New Threading.Thread(AddressOf LogWindowFormThread)
-        Me._LogWindowForms.Add(CStr(windowNo), Nothing)
+        ' The table is replaced by a copy with the new entry, never changed in place, so another
+        ' thread going through its keys (SendLog, Dispose) is not disturbed.
+        Dim forms As New Dictionary(Of String, LogWindowForm)(Me._LogWindowForms)
+        forms.Add(CStr(windowNo), Nothing)
+        Me._LogWindowForms = forms
         Me._LogWindowFormsThread.Add(CStr(windowNo), Nothing)
         Me._LogWindowFormsThread(CStr(windowNo)) = thread
         Me._LogWindowFormsThread(CStr(windowNo)).SetApartmentState(Threading.ApartmentState.STA)
         Me._LogWindowFormsThread(CStr(windowNo)).Start(windowNo)
 
-        ' The entry is added above with Nothing, so the new thread only sets its value and the
-        ' dictionary never grows while this loop reads it. Wait for the form, then its handle,
-        ' before the number is offered in the select form.
+        ' The entry is added above with Nothing, so the new thread only sets its value, in a copy
+        ' as above. Wait for the form, then its handle, before the number is offered in the select
+        ' form.
         Do Until Me._LogWindowForms.ContainsKey(CStr(windowNo))
             '生成待機
         Loop
@@ -315,8 +319,11 @@ Partial Friend Class FormHandleThread
     Private Sub LogWindowFormThread(ByVal arg As Object)
         Dim key As String = CStr(arg)
 
-        ' The key is the window number as a string, the entry CreateLogWindowForm added.
-        Me._LogWindowForms(key) = New LogWindowForm(Me._ThreadSeqNo, key, Me._formConfigNo, Define.Path.AppIniFilePath, Me._SaveLogFilePath)
+        ' The key is the window number as a string, the entry CreateLogWindowForm added. The form
+        ' goes into a copy of the table, as there.
+        Dim forms As New Dictionary(Of String, LogWindowForm)(Me._LogWindowForms)
+        forms(key) = New LogWindowForm(Me._ThreadSeqNo, key, Me._formConfigNo, Define.Path.AppIniFilePath, Me._SaveLogFilePath)
+        Me._LogWindowForms = forms
 
         Dim handle As Integer = CInt(Me._LogWindowForms(key).Handle)
 

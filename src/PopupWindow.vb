@@ -78,6 +78,8 @@ Public Class PopupWindow
                 MyBase.Width = _hideWidth
                 _isVisible = True
             Else
+                ' Hiding ends any opening still in progress, so OpenTimer cannot show it again.
+                OpenTimer.Stop()
                 Dim c As Control
                 For Each c In Me.Controls
                     c.Visible = False
@@ -361,8 +363,10 @@ Public Class PopupWindow
         ' slides up. It also undoes any sideways drag; Unknown leaves the position unchanged.
         SetDisplayPosition()
 
-        ' While hidden, Height reads the saved value, so this check works before the window is
-        ' shown.
+        ' The window is shown before the countdown starts, because showing it resizes the form
+        ' and the Resize handler stops CloseTimer.
+        If Not Me.Visible Then Me.Visible = True
+
         If (Me.Height = maxHeigt) Then
             OpenTimer.Stop()
             ' DisplayTime 0 keeps the window open until it is closed or clicked.
@@ -374,8 +378,6 @@ Public Class PopupWindow
                 CloseTimer.Start()
             End If
         End If
-
-        If Not Me.Visible Then Me.Visible = True
     End Sub
 
     Private Sub CloseTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles CloseTimer.Tick

@@ -155,6 +155,9 @@ Public Class FormsTests
         Dim selector As LogWindowSelectForm = CType(Member(_log, "_LogWindowSelectForm"), LogWindowSelectForm)
 
         ' The bar's button opens the list; its last entry opens window 2 with the lines so far.
+        ' A pass through the window table, as SendLog makes on the log's thread, goes on meanwhile.
+        Dim pass As IEnumerator(Of String) = CType(Field(_log, "_LogWindowForms"), Dictionary(Of String, LogWindowForm)).Keys.GetEnumerator()
+        Assert.True(pass.MoveNext())
         Run(bar, Sub() bar.WindowSelectorButton.PerformClick())
         Assert.True(OnForm(selector, Function() selector.Visible))
         Run(selector, Sub() selector.WindowListBox.SelectedIndex = selector.WindowListBox.Items.Count - 1)
@@ -164,6 +167,7 @@ Public Class FormsTests
                                w2 = Window("2")
                                Return w2 IsNot Nothing AndAlso TabText(w2).Contains("so far")
                            End Function)
+        pass.MoveNext()
         Assert.Equal({1, 2}, OnForm(selector, Function() selector.WindowListBox.Items.OfType(Of Integer).ToArray()))
 
         ' From window 2 the list marks window 2; picking 1 shows the hidden window 1 again.
@@ -249,6 +253,40 @@ Public Class FormsTests
         alert.Lines(0).CallAction = New Config.CallAction With {.NoticePopup = False, .AlertDialog = True}
         Send(alert)
         Assert.True(OnForm(bar, Function() bar._AlertDialog IsNot Nothing AndAlso bar._AlertDialog.Visible))
+    End Sub
+
+    <Fact>
+    Public Sub CalledLines_PopupClosesOnClickWhileOpeningAndAfterItsTime()
+        Dim bar As ControlBarForm = CType(Field(_log, "_ControlBarForm"), ControlBarForm)
+        Dim popup As PopupWindow = bar._PopupWindow
+        Dim called = Function(text As String)
+                         Dim lines As LogLines = Batch("#80aaff|" & text)
+                         lines.Lines(0).IsCalled = True
+                         lines.Lines(0).CallAction = New Config.CallAction With {.NoticePopup = True, .Sound2Use = False}
+                         Return lines
+                     End Function
+        ' Closed while it still opens, it stays closed.
+        Run(bar, Sub()
+                     bar.SendMessage("RaiseCallAction", called("popup closed early").Lines)
+                     popup.CloseButton.PerformClick()
+                 End Sub)
+        Threading.Thread.Sleep(500)
+        Assert.False(OnForm(bar, Function() popup.Visible))
+
+        ' Shown at once, it closes after its time.
+        Run(bar, Sub()
+                     popup.DisplaySpeed = 0
+                     popup.DisplayTime = 1
+                 End Sub)
+        Try
+            Send(called("popup at once"))
+            WaitFor("the popup to close", Function() Not OnForm(bar, Function() popup.Visible))
+        Finally
+            Run(bar, Sub()
+                         popup.DisplaySpeed = 3
+                         popup.DisplayTime = 7
+                     End Sub)
+        End Try
     End Sub
 
 End Class
