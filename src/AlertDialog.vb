@@ -47,7 +47,8 @@ Public Class AlertDialog
     End Sub
 
     Private Sub Initialize()
-        Me.Opacity = CON_OpacityLimit_Interval
+        Me.Opacity = CON_OpacityLimit_Upper
+        Me.Timer1.Interval = CON_OpacityLimit_Interval
         Me.Timer1.Start()
     End Sub
     ''' <summary>

@@ -58,7 +58,7 @@ Friend Class BattleHelperForm
         Dim battleLogInfos As String = My.Resources.海戦ログ
         _matchingInfoList = New List(Of BattleLogMatchingInfo)
         ' Whitespace-only segments, including the ones left between CR and LF, are skipped.
-        For Each line In battleLogInfos.Split(vbCr)
+        For Each line In battleLogInfos.Split(ControlChars.Cr, ControlChars.Lf)
             If Not line.Trim.Length = 0 Then
                 _matchingInfoList.Add(New BattleLogMatchingInfo(line))
             End If
@@ -75,7 +75,7 @@ Friend Class BattleHelperForm
                 Dim params As New Dictionary(Of String, String)
                 For Each parName In info.ParamNames
                     params.Add(parName, match.Value)
-                    match.NextMatch()
+                    match = match.NextMatch()
                 Next
                 SetInfo(params, info.Status, logInfo.LogDateTimeDT)
             End If

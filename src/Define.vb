@@ -228,7 +228,7 @@ Friend Class Define
                         Try
                             ' A code that fails to parse leaves Color.Empty for that kind instead
                             ' of stopping the build.
-                            aColor = ColorTranslator.FromHtml(htmlCode)
+                            aColor = ColorTranslator.FromHtml("#" & htmlCode)
                         Catch ex As Exception
                         End Try
 

@@ -30,7 +30,7 @@ Public Class FormInfoKeeper
         ' override the Top and Left restored below.
         _form.StartPosition = FormStartPosition.Manual
 
-        Dim _strBuilder As New StringBuilder
+        Dim _strBuilder As New StringBuilder(BUFF_LEN)
         GetPrivateProfileString(Me._section, "Top", "0", _strBuilder, BUFF_LEN, Me._filePath)
         ' Non-numeric entries are ignored and the form keeps its current value. A missing Top or
         ' Left yields "0", which moves the form to 0.
@@ -161,7 +161,7 @@ Public Class FormInfoKeeper
 
     Public Function GetSetting(ByVal key As String, Optional ByVal defaultValue As String = "") As String
         Dim iniValue As String = String.Empty
-        Dim strBuilder As New System.Text.StringBuilder
+        Dim strBuilder As New System.Text.StringBuilder(BUFF_LEN)
 
         ' Returns defaultValue when the section or key is missing.
         GetPrivateProfileString(Me._section, key, defaultValue, strBuilder, BUFF_LEN, Me._filePath)

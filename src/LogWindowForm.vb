@@ -1043,7 +1043,7 @@ Partial Public Class LogWindowForm
             End If
 
             Dim html As String = resource
-            html = html.Replace("{1}", replaceValue)
+            html = html.Replace("{1}", Net.WebUtility.HtmlEncode(replaceValue))
             Dim num As Integer = DateTime.Now.Millisecond
             Dim wrtName As String = L3.MD5Converter.GetStringMD5Hash(num.ToString & html) & ".html"
             Dim wrtFilePath As String = IO.Path.Combine(Define.Path.TmpDir, wrtName)

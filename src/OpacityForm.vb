@@ -16,7 +16,7 @@ Partial Public Class OpacityForm
         Set(ByVal value As Integer)
             ' Clamp into Minimum..Maximum (40..100), e.g. 130 becomes 100 and 10 becomes 40.
             Me.TrackBar1.Value = Math.Max(Math.Min(value, Me.TrackBar1.Maximum), Me.TrackBar1.Minimum)
-            Me.ParLabel.Text = String.Format("{0} %", value)
+            Me.ParLabel.Text = String.Format("{0} %", Me.TrackBar1.Value)
         End Set
     End Property
 

@@ -196,7 +196,8 @@ Friend Class VersionChecker
 
 
     ''' <summary>
-    ''' Cancels and drops the client. Any exception is ignored.
+    ''' Cancels and drops the client, and ends the check, since dropping the client unhooks the
+    ''' completed handler that would clear IsChecking. Any exception is ignored.
     ''' </summary>
     Public Sub NavigateStop()
         Try
@@ -204,6 +205,7 @@ Friend Class VersionChecker
                 VersionServerWebClient.CancelAsync()
                 VersionServerWebClient.Dispose()
                 VersionServerWebClient = Nothing
+                IsChecking = False
             End If
         Catch ex As Exception
 
