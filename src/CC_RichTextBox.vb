@@ -86,6 +86,12 @@ Public Class CC_RichTextBox
 
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' The Graphics from the constructor holds a device context until it is disposed.
+        If (disposing) Then Me._graphics.Dispose()
+        MyBase.Dispose(disposing)
+    End Sub
+
     Private Sub Test()
 
 
@@ -94,10 +100,11 @@ Public Class CC_RichTextBox
 #Region "Font property"
     Property SelectionFontStyle() As System.Drawing.FontStyle
         Get
-            Return Me.SelectionFont.Style
+            ' A selection of mixed fonts has no SelectionFont; the box's own font stands for it.
+            Return If(Me.SelectionFont, Me.Font).Style
         End Get
         Set(ByVal value As System.Drawing.FontStyle)
-            Me.SelectionFont = New System.Drawing.Font(Me.SelectionFont, value)
+            Me.SelectionFont = New System.Drawing.Font(If(Me.SelectionFont, Me.Font), value)
         End Set
     End Property
 
@@ -160,14 +167,19 @@ Public Class CC_RichTextBox
         End If
 
         ' TextLength is still 0 here when appends were buffered. A failure building or setting the
-        ' RTF is ignored, and the buffered lines are not shown.
-        If (TextLength = 0) Then
+        ' RTF is logged, the buffered lines are not shown, and False is returned.
+        Dim result As Boolean = True
+        If (Me._RTFConverter IsNot Nothing AndAlso TextLength = 0) Then
             Try
                 Me.Rtf = Me._RTFConverter.GetRTF()
 
             Catch ex As Exception
+                L3.Logger.Log(999, ex.ToString)
+                result = False
             End Try
         End If
+        ' The buffer belongs to this batch only; later appends go to the box itself.
+        Me._RTFConverter = Nothing
 
         If (Me._beforeIsSelectedEnd) Then
             Me.Select(Me.TextLength, 0)
@@ -192,7 +204,7 @@ Public Class CC_RichTextBox
 
         Me._isUpdating = False
 
-        Return True
+        Return result
 
     End Function
 
@@ -202,12 +214,13 @@ Public Class CC_RichTextBox
     ''' </summary>
     Public Sub AppendHangingText(ByVal logRGB As String, ByVal leftPart As String, ByVal rightPart As String, ByVal isBold As Boolean)
 
-        If (TextLength = 0) Then
+        ' Only inside a batch that BeginUpdate started on an empty box are lines buffered.
+        If (Me._RTFConverter IsNot Nothing AndAlso TextLength = 0) Then
             Try
-                ' Backslash is the RTF escape character, so it is doubled before the text goes
+                ' Backslash and braces are RTF syntax, so they are escaped before the text goes
                 ' into RTF source.
-                leftPart = leftPart.Replace("\", "\\")
-                rightPart = rightPart.Replace("\", "\\")
+                leftPart = leftPart.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}")
+                rightPart = rightPart.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}")
                 If (isBold) Then rightPart = "\b " + rightPart + "\b0"
 
                 ' Width is counted in Shift_JIS bytes, so a double-byte character counts 2: "ab"
@@ -285,6 +298,7 @@ Public Class CC_RichTextBox
             rtb.SelectAll()
             rtb.SelectedText = ""
             _baseRTF = rtb.Rtf
+            rtb.Dispose()
         End Sub
 
         Friend Sub AppendLineDol(ByVal leftPart As String, ByVal rightPart As String, ByVal rgb As String, ByVal isBold As Boolean)
@@ -409,17 +423,20 @@ Public Class CC_RichTextBox
 #Region "LinkDoubleClicked"
 
     Private _isLinkClicking As Boolean = False
+    ' LinkClicked comes before the MouseDown of the same press.
+    Private _isLinkPressed As Boolean = False
 
     Public Event LinkDoubleClicked(ByVal sender As Object, ByVal e As LinkClickedEventArgs)
     Private _linkClickedEventArgs As LinkClickedEventArgs
 
 
     ''' <summary>
-    ''' Arguments are kept so the next left double click can report the link.
+    ''' Arguments are kept so a left double click that starts on the link can report it.
     ''' </summary>
     Private Sub MyRichTextBox_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkClickedEventArgs) Handles MyBase.LinkClicked
         Me._linkClickedEventArgs = e
         Me._isLinkClicking = True
+        Me._isLinkPressed = True
     End Sub
 
     Private Sub MyRichTextBox_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
@@ -428,7 +445,11 @@ Public Class CC_RichTextBox
                 RaiseEvent LinkDoubleClicked(sender, Me._linkClickedEventArgs)
             End If
             Me._isLinkClicking = False
+        ElseIf (Not Me._isLinkPressed) Then
+            ' A press off a link forgets the link clicked before it.
+            Me._isLinkClicking = False
         End If
+        Me._isLinkPressed = False
 
     End Sub
 

@@ -105,15 +105,16 @@ Public Class FormsTests
 
     <Fact>
     Public Sub LogLines_AppearInTheirTabs()
-        Dim lines As LogLines = Batch("#ffffff|Alice>hello", "#f2f279|Bob >>>psst", "#80aaff|called line", "#80aaff|filtered line")
+        Dim lines As LogLines = Batch("#ffffff|Alice>hello {x}", "#f2f279|Bob >>>psst", "#80aaff|called line", "#80aaff|filtered line")
         lines.Lines(2).IsCalled = True
         lines.Lines(3).IsFilterd = True
         Dim w As LogWindowForm = SendAndShowAll(lines)
         Assert.Contains("psst", TabText(w))
         Assert.DoesNotContain("filtered line", TabText(w))
 
+        ' The tab's first lines go in as one RTF block; braces in them stay text.
         Click(w, ColourButton(w, "#ffffff"))
-        Assert.Contains("hello", TabText(w))
+        Assert.Contains("hello {x}", TabText(w))
         Assert.DoesNotContain("psst", TabText(w))
 
         Click(w, w.CC_CallLogButton)
