@@ -33,6 +33,9 @@ Class CC_ListView : Inherits ListView
         _MoveLineMenuItem.Visible = False
         _MoveUpMenuItem.Visible = False
         _MoveDownMenuItem.Visible = False
+        ' Append and rename open label editing, so they start off like LabelEdit.
+        _AppendMenuItem.Enabled = MyBase.LabelEdit
+        _RenameMenuItem.Enabled = MyBase.LabelEdit
 
         _DefaultContextMenu.MenuItems.Add(_AppendMenuItem)
         _DefaultContextMenu.MenuItems.Add(_RemoveMenuItem)
@@ -286,12 +289,15 @@ Class CC_ListView : Inherits ListView
         Next
 
         ' Numbering starts at 1 and takes the first number not already in use. Example: with
-        ' NewItem1 and NewItem2 present, the new item is NewItem3.
+        ' NewItem1 and NewItem2 present, the new item is NewItem3. A name without %num% gets the
+        ' number at its end once the bare name is taken: Group, then Group2.
+        Dim defaultName As String = ItemLabelDefaultName
         Dim num As Integer = 1
-        While prevList.Contains(ItemLabelDefaultName.Replace("%num%", num))
+        While prevList.Contains(defaultName.Replace("%num%", num))
             num += 1
+            If Not defaultName.Contains("%num%") Then defaultName &= "%num%"
         End While
-        Dim name As String = ItemLabelDefaultName.Replace("%num%", num)
+        Dim name As String = defaultName.Replace("%num%", num)
 
         Dim newItem As New ListViewItem(name)
         Me.Items.Add(newItem)
@@ -548,13 +554,17 @@ Class CC_ListView : Inherits ListView
         End Enum
 
         Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
+            ' A row without a subitem for the column (an appended row has only its text) sorts
+            ' as empty.
+            Dim xText As String = If(col < CType(x, ListViewItem).SubItems.Count, CType(x, ListViewItem).SubItems(col).Text, "")
+            Dim yText As String = If(col < CType(y, ListViewItem).SubItems.Count, CType(y, ListViewItem).SubItems(col).Text, "")
             If sort = eSortOrder.Asc Then
                 ' This compares the column's text as strings with String.Compare, not as numbers.
                 ' Example: "10" sorts before "9".
-                Return String.Compare(CType(x, ListViewItem).SubItems(col).Text, CType(y, ListViewItem).SubItems(col).Text)
+                Return String.Compare(xText, yText)
             Else
                 ' Descending order negates the ascending comparison.
-                Return -String.Compare(CType(x, ListViewItem).SubItems(col).Text, CType(y, ListViewItem).SubItems(col).Text)
+                Return -String.Compare(xText, yText)
             End If
         End Function
     End Class
