@@ -37,7 +37,7 @@ Friend Class CC_ColorCombobox : Inherits ComboBox
 
     Public Function AddItem(ByVal text As String, ByVal fontColor As Color, ByVal backColor As Color) As Integer
         Dim item As New ComboBoxItem(text, fontColor, backColor)
-        MyBase.Items.Add(item)
+        Return MyBase.Items.Add(item)
     End Function
 
     Public Sub New()

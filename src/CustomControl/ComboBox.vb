@@ -52,7 +52,7 @@ Public Class ComboBox
     Public Function AddItem(ByVal text As String, ByVal fontColor As Color, ByVal backColor As Color) As Integer
         Dim item As New ComboBoxItem(text, fontColor, backColor)
 
-        Me.Items.Add(item)
+        Return Me.Items.Add(item)
     End Function
 
     Private Sub ComboBox_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles Me.DrawItem

@@ -11,7 +11,7 @@ Namespace CustomControl
 
         Public Function AddItem(ByVal text As String, ByVal fontColor As Color, data As Object) As Integer
             Dim item As New ListBoxItem(text, fontColor, data)
-            Me.Items.Add(item)
+            Return Me.Items.Add(item)
         End Function
 
         Public Function SetItem(ByVal index As Integer, ByVal text As String, ByVal fontColor As Color, data As Object) As Integer
@@ -153,6 +153,11 @@ Public Class MyRichTextBox
         _graphics = Me.CreateGraphics()
         SetProc()
     End Sub
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' The Graphics from the constructor holds a device context until it is disposed.
+        If disposing Then _graphics.Dispose()
+        MyBase.Dispose(disposing)
+    End Sub
     Private Sub Test()
 
     End Sub
@@ -166,16 +171,19 @@ Public Class MyRichTextBox
     Private _scrollPos As Int32 = 0
 
     Private _isLinkClicking As Boolean = False
+    ' LinkClicked comes before the MouseDown of the same press.
+    Private _isLinkPressed As Boolean = False
     Private _linkClickedEventArgs As LinkClickedEventArgs
 #End Region
 
 #Region "Property"
     Public Property SelectionFontStyle() As System.Drawing.FontStyle
         Get
-            Return MyBase.SelectionFont.Style
+            ' A selection of mixed fonts has no SelectionFont; the box's own font stands for it.
+            Return If(MyBase.SelectionFont, MyBase.Font).Style
         End Get
         Set(ByVal value As FontStyle)
-            MyBase.SelectionFont = New Font(MyBase.SelectionFont, value)
+            MyBase.SelectionFont = New Font(If(MyBase.SelectionFont, MyBase.Font), value)
         End Set
     End Property
     Public Property AutoScrollEnabled As Boolean = True
@@ -437,18 +445,22 @@ Public Class MyRichTextBox
     Private Sub MyRichTextBox_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkClickedEventArgs) Handles Me.LinkClicked
         _linkClickedEventArgs = e
         _isLinkClicking = True
+        _isLinkPressed = True
     End Sub
 
     Private Sub MyRichTextBox_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
-        ' A double-click raises LinkDoubleClicked only if LinkClicked has set the flag since
-        ' the last double-click, and it passes the args of the latest link click. Any
-        ' double-click clears the flag, whatever the button.
+        ' A double-click raises LinkDoubleClicked only if its first press was on a link, and it
+        ' passes the args of that link click. Any double-click, and any single press off a
+        ' link, clears the flag, whatever the button.
         If e.Clicks = 2 Then
             If _isLinkClicking AndAlso e.Button = MouseButtons.Left Then
                 RaiseEvent LinkDoubleClicked(sender, _linkClickedEventArgs)
             End If
             _isLinkClicking = False
+        ElseIf Not _isLinkPressed Then
+            _isLinkClicking = False
         End If
+        _isLinkPressed = False
     End Sub
 #End Region
 End Class
@@ -686,6 +698,7 @@ Partial Public Class MyTabControl
         e.Graphics.DrawString(page.Text, e.Font, brushFore, rect, rectSFMT)
         brushFore.Dispose()
         brushBack.Dispose()
+        rectSFMT.Dispose()
     End Sub
 
     Private Sub MyTabControl_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
