@@ -17,6 +17,7 @@ Class FileTimerWatcher
     Private WithEvents _timer As New Timers.Timer
     Private _isTimerStarterd As Boolean = False
     Private _isBusy As Boolean = False
+    Private _busyLock As New Object
     ''' <summary>
     ''' Maps full path to file length in bytes from the last poll.
     ''' </summary>
@@ -53,9 +54,11 @@ Class FileTimerWatcher
 
     Friend Function FileUpdateCheck(ByVal IsFirst As Boolean) As Boolean
 
-        'すでに処理中の場合の考慮
-        If _isBusy Then Return True
-        _isBusy = True
+        'すでに処理中の場合の考慮（タイマーはスレッドプールで重なって走るので、確認と設定を一度に行う）
+        SyncLock _busyLock
+            If _isBusy Then Return True
+            _isBusy = True
+        End SyncLock
 
         'DirectoryNotExistsErrorの場合は、監視をスキップする（ゲームの再起動などを許容するため）
         If Not IO.Directory.Exists(Directory) AndAlso IgnoreDirectoryNotExistsError Then
@@ -64,7 +67,13 @@ Class FileTimerWatcher
         End If
 
         Dim befList = _fileList
-        _fileList = GetFileList(Directory, Filter)
+        Try
+            _fileList = GetFileList(Directory, Filter)
+        Catch
+            ' 一覧が取れなかった回も処理中を解き、次の回で前回の一覧と比べ直す
+            _isBusy = False
+            Throw
+        End Try
 
         If IsFirst Then
             _isBusy = False
@@ -113,13 +122,13 @@ Class FileTimerWatcher
         Dim f() As IO.FileInfo
         Dim filePattern As String
         ' Filter may hold several patterns separated by "|", e.g. "*.txt|*.log"; a file matching
-        ' two patterns is added twice and Add throws.
+        ' two patterns is listed once.
         For Each filePattern In filePatterns.Split("|")
             f = d.GetFiles(filePattern)
             For Each fileInfo As IO.FileInfo In f
                 ' Refresh re-reads the file so Length is its current size.
                 fileInfo.Refresh()
-                _listDictionary.Add(fileInfo.FullName, fileInfo.Length)
+                _listDictionary(fileInfo.FullName) = fileInfo.Length
             Next
         Next
 

@@ -20,6 +20,7 @@ Class FileTimerWatcher
     Private WithEvents _timer As New Timers.Timer
     Private _isTimerStarterd As Boolean = False
     Private _isBusy As Boolean = False
+    Private _busyLock As New Object
     ''' <summary>
     ''' _filePath and _fileDate are parallel arrays: _fileDate(i) is the last write time of
     ''' _filePath(i).
@@ -59,11 +60,21 @@ Class FileTimerWatcher
 
 
         ' The timer fires on a thread-pool thread; while a tick is still running, later ticks
-        ' return at once.
-        If _isBusy Then Exit Sub
-        _isBusy = True
+        ' return at once. The flag is tested and set under a lock, so two ticks cannot both pass.
+        SyncLock _busyLock
+            If _isBusy Then Exit Sub
+            _isBusy = True
+        End SyncLock
 
-        Dim nowFilelist() As String = GetFileList(Directory, Filter)
+        Dim nowFilelist() As String
+        Try
+            nowFilelist = GetFileList(Directory, Filter)
+        Catch
+            ' A tick whose listing fails clears the flag, so the next tick tries again against the
+            ' same baseline.
+            _isBusy = False
+            Throw
+        End Try
 
         Dim i As Integer
         Dim j As Integer

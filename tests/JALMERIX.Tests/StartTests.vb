@@ -43,6 +43,25 @@ Public Class StartTests
             File.Delete(logPath)
             File.Delete(Path.Combine(Define.Path.ChatSaveDir, fileName.Substring(0, 6), fileName))
         End Try
+
+        ' A scan that fails, here while the folder is gone (the watcher's default reports that),
+        ' does not end the watching.
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "watch" & fileName)
+        Directory.CreateDirectory(folder)
+        Dim plain As New L3.FileTimerWatcher With {.Directory = folder, .IsNotifyCreated = True}
+        Dim created As String = Nothing
+        AddHandler plain.FileCreated, Sub(p) created = p
+        plain.WatchStart()
+        Try
+            Directory.Delete(folder)
+            Thread.Sleep(500)
+            Directory.CreateDirectory(folder)
+            File.WriteAllText(Path.Combine(folder, fileName), "")
+            WaitFor("the file in the folder that came back", Function() created IsNot Nothing)
+        Finally
+            plain.WatchStop()
+            Directory.Delete(folder, True)
+        End Try
     End Sub
 
     ''' <summary>
