@@ -36,8 +36,9 @@ Public Class md5Converter
         Dim fStream As System.IO.FileStream = Nothing
 
         Try
-            ' Only an existing file can be opened; a missing path throws.
-            fStream = New System.IO.FileStream(path, IO.FileMode.Open)
+            ' Only an existing file can be opened; a missing path throws. It is opened for reading
+            ' only, and a file another process has open for writing can still be read.
+            fStream = New System.IO.FileStream(path, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
 
             Dim my_md5 As New Security.Cryptography.MD5CryptoServiceProvider()
 

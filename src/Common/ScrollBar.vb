@@ -44,7 +44,7 @@ Public Class ScrollBar
     End Function
 
     <DllImport("user32.dll", CharSet:=CharSet.Ansi, SetLastError:=True, ExactSpelling:=True)> _
-    Public Shared Function SetScrollPos(ByVal hWnd As IntPtr, ByVal nbar As Short, ByRef pos As Integer) As Integer
+    Public Shared Function SetScrollPos(ByVal hWnd As IntPtr, ByVal nBar As Integer, ByVal nPos As Integer, ByVal bRedraw As Boolean) As Integer
     End Function
 
     Public Shared Sub ScrollToTop(ByRef control As Control)

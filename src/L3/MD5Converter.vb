@@ -31,7 +31,9 @@ Namespace L3
 			Dim fs As FileStream = Nothing
 
 			Try
-				fs = New FileStream(path, FileMode.Open)
+				' Opened for reading only; ReadWrite sharing lets a file that another process still
+				' has open for writing be read.
+				fs = New FileStream(path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
 				Dim md5 As New MD5CryptoServiceProvider
 				Dim bytes As Byte() = md5.ComputeHash(fs)
 				sReturn = BitConverter.ToString(bytes).ToLower.Replace("-", "")

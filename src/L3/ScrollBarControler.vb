@@ -65,7 +65,7 @@ Namespace L3
 
 		Public Declare Function SendMessageA Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
 
-		Public Declare Function SetScrollPos Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal nbar As Short, ByRef pos As Integer) As Integer
+		Public Declare Function SetScrollPos Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal nBar As Integer, ByVal nPos As Integer, ByVal bRedraw As Boolean) As Integer
 
 		Friend Shared Sub ScrollToTop(ByRef control As Control) '最上部までスクロール
 			' lParam 0 targets the window's own vertical scroll bar rather than a separate
