@@ -311,7 +311,7 @@ Friend Class GhostFormMaterializer
         leftX = form.Left
         rightX = leftX + DEFAULT_MOUSE_ON_BORDER_WIDTH
         upY = form.Top
-        downY = form.Height
+        downY = form.Top + form.Height
         If (leftX <= mouse.X) AndAlso (mouse.X <= rightX) AndAlso (upY <= mouse.Y) AndAlso (mouse.Y <= downY) Then
             ret = ret Or ePauseSwitch.Left
         End If
@@ -320,11 +320,12 @@ Friend Class GhostFormMaterializer
         leftX = form.Left + form.Width - DEFAULT_MOUSE_ON_BORDER_WIDTH
         rightX = form.Left + form.Width
         upY = form.Top
-        downY = form.Height
+        downY = form.Top + form.Height
         If (leftX <= mouse.X) AndAlso (mouse.X <= rightX) AndAlso (upY <= mouse.Y) AndAlso (mouse.Y <= downY) Then
             ret = ret Or ePauseSwitch.Right
         End If
 
+        Return ret
     End Function
     Private Function IsOnRectangle(ByVal point As Point, ByVal targetArea As Rectangle) As Boolean
         If (targetArea.Left <= point.X) AndAlso _
@@ -483,12 +484,13 @@ Friend Class GhostFormMaterializer
     End Sub
 
     ''' <summary>
-    ''' Stops pointer watching when the form closes.
+    ''' Stops pointer watching and fading when the form closes. Enabled goes first, since disabling
+    ''' starts the fade back to FormOpacity.
     ''' </summary>
     Private Sub TargetForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles TargetForm.FormClosed
+        Me.Enabled = False
         Me.MouseWatchTimer.Stop()
         Me.GhostTimer.Stop()
-        Me.Enabled = False
     End Sub
 
 End Class

@@ -463,10 +463,11 @@ Namespace L3
         End Sub
 
         Private Sub TargetForm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles TargetForm.FormClosed
-            ' Stops both timers once the form is closed.
+            ' Stops both timers once the form is closed. Enabled goes first: disabling starts the
+            ' fade back to FormOpacity, which a closed form must not get.
+            Enabled = False
             MouseWatchTimer.Stop()
             GhostTimer.Stop()
-            Enabled = False
         End Sub
 
     End Class
