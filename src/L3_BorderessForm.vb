@@ -173,6 +173,10 @@ Public Class L3_BorderessForm
 
         g.Flush()
         g.Dispose()
+        p1.Dispose()
+        p2.Dispose()
+        p3.Dispose()
+        s2.Dispose()
     End Sub
 
     ''' <summary>

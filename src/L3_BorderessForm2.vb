@@ -199,6 +199,10 @@ Public Class L3_BorderessForm2
 
         g.Flush()
         g.Dispose()
+        p1.Dispose()
+        p2.Dispose()
+        p3.Dispose()
+        s2.Dispose()
     End Sub
 
     ''' <summary>

@@ -20,17 +20,19 @@ Namespace Common
 
         Private Shared Function GetFileMD5Hash(ByVal path As String) As String
             Dim fs As FileStream = Nothing
+            Dim md5 As MD5CryptoServiceProvider = Nothing
             Dim MD5hash As String = ""
             Try
                 ' FileShare.ReadWrite lets the hash be taken while another process still has the
                 ' file open for writing.
                 fs = New FileStream(path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-                Dim md5 As New MD5CryptoServiceProvider
+                md5 = New MD5CryptoServiceProvider
                 Dim hashData() As Byte = md5.ComputeHash(fs)
                 MD5hash = BitConverter.ToString(hashData).ToLower().Replace("-", "")
             Catch ex As Exception
                 Throw ex
             Finally
+                If md5 IsNot Nothing Then md5.Dispose()
                 If fs Is Nothing = False Then
                     fs.Close()
                     fs.Dispose()

@@ -27,7 +27,7 @@ Friend Class FileCompare
         Dim fileStream As System.IO.FileStream = Nothing
 
         Dim hash As Byte()
-        Dim md5 As System.Security.Cryptography.MD5CryptoServiceProvider
+        Dim md5 As System.Security.Cryptography.MD5CryptoServiceProvider = Nothing
         Dim hashString As String = ""
 
         Try
@@ -47,6 +47,7 @@ Friend Class FileCompare
             Throw ex
 
         Finally
+            If md5 IsNot Nothing Then md5.Dispose()
             If fileStream IsNot Nothing Then
                 fileStream.Close()
                 fileStream.Dispose()
