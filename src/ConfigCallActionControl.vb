@@ -170,7 +170,7 @@ Public Class ConfigCallActionControl
 
         Dim ret As Integer
         Dim nativeInfo As New PopupConfigInfoNative
-        Dim s As New System.Text.StringBuilder
+        Dim s As New System.Text.StringBuilder(BUFF_LEN)
 
         Dim d As String = ""
         d = Me.MaxRowNumericUpDown.Value.ToString

@@ -150,9 +150,9 @@ Public Class ConfigFilterContol
         Me.SoundComboBox.Items.Add("Question")
 
         If Directory.Exists(Me._soundDir) Then
-            ' Subfolders are searched too, but only the bare file name is listed.
+            ' Only the top folder is searched, since playback looks for the bare name there.
             Dim files As String() = Directory.GetFiles(Me._soundDir, "*.*",  _
-                SearchOption.AllDirectories)
+                SearchOption.TopDirectoryOnly)
 
             If files.Length > 0 Then
                 Me.SoundComboBox.Items.Add(CON_CALL_SOUND_SEPARATOR)
@@ -817,7 +817,7 @@ Public Class ConfigFilterContol
             ofd.CheckPathExists = True
             ofd.Multiselect = False
 
-            If ofd.ShowDialog() <> DialogResult.OK Then Exit Sub
+            If ofd.ShowDialog() <> DialogResult.OK Then ofd.Dispose() : Exit Sub
 
             Dim selFile As String = ""
             selFile = ofd.FileName

@@ -7,6 +7,8 @@ Friend Class ConfigForm
     Private _formInfoKeeper As FormInfoKeeper
     Private _prevTabIndex As Integer = 0
     Private _tempConfigInfo As Config.ConfigInfo
+    ' 直前の適用で保存に失敗したか（OKはこのとき閉じない）
+    Private _applyFailed As Boolean = False
 
     Friend Sub SendMessage(ByVal key As String, ByVal value As Object)
         Logger.Log(Logger.eLogLevel.DEBUG, "Start")
@@ -96,8 +98,9 @@ Friend Class ConfigForm
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        ' Apply catches its own errors, so the staged files are deleted even when saving failed.
+        ' Apply catches its own errors; when saving failed the form stays open with the staged files.
         Me.Apply_Button_Click(Me.Apply_Button, Nothing)
+        If _applyFailed Then Return
 
         '保留としていた音声ファイルを削除する()
         Dim DirPath As String = Define.Path.TmpSoundDir()
@@ -119,6 +122,7 @@ Friend Class ConfigForm
             End If
         Next
 
+        _applyFailed = False
         Try
             '新しいファイルを移動する()
             Dim DirPath As String = Define.Path.SoundDir()
@@ -166,6 +170,7 @@ Friend Class ConfigForm
             Next
         Catch ex As Exception
             ' Steps that finished before the failure are not undone.
+            _applyFailed = True
             MsgBox("設定情報の保存に失敗しました。", MsgBoxStyle.Exclamation)
         End Try
     End Sub

@@ -68,8 +68,8 @@ Public Class ConfigGhostControl
                 MessageBoxIcon.Exclamation)
         End If
 
-        ' ほかにはワーニングを出さないので、常にOK
-        Return True
+        ' ワーニングに「いいえ」と答えたときだけNG（ほかにはワーニングを出さないのでOK）
+        Return dResult <> Windows.Forms.DialogResult.No
     End Function
 
 End Class

@@ -193,7 +193,7 @@ Public Class ConfigInfo
         End If
 
 
-        Dim buffer As New Text.StringBuilder("")
+        Dim buffer As New Text.StringBuilder(256)
 
         '' ログフィルタオプション
         Declares.GetPrivateProfileString("LogFilterOption", "CalledExcept", "0", buffer, 256, _iniFilePath)
@@ -204,15 +204,15 @@ Public Class ConfigInfo
         GhostInfo.Load()
 
         '''' 背景
-        buffer = New Text.StringBuilder("")
+        buffer = New Text.StringBuilder(256)
         Declares.GetPrivateProfileString("BGColor", "R", "0", buffer, 256, _iniFilePath)
         ' CType throws on non-numeric text, so a hand-edited colour value stops Load here. A
         ' missing key yields "0".
         BGColorR = CType(buffer.ToString, Integer)
-        buffer = New Text.StringBuilder("")
+        buffer = New Text.StringBuilder(256)
         Declares.GetPrivateProfileString("BGColor", "G", "0", buffer, 256, _iniFilePath)
         BGColorG = CType(buffer.ToString, Integer)
-        buffer = New Text.StringBuilder("")
+        buffer = New Text.StringBuilder(256)
         Declares.GetPrivateProfileString("BGColor", "B", "0", buffer, 256, _iniFilePath)
         BGColorB = CType(buffer.ToString, Integer)
 

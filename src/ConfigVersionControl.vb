@@ -294,7 +294,7 @@ Public Class ConfigVersionControl
                 Else
                     Dim msg As String
                     msg = "バージョン" & checkResult.VersionInfo("Version") & "が公開されています。"
-                    MsgBox(msg, MsgBoxStyle.Information Or MsgBoxStyle.YesNo, caption)
+                    MsgBox(msg, MsgBoxStyle.Information, caption)
 
                 End If
 

@@ -89,7 +89,7 @@ Partial Class SettingDialog
         'Apply_Button
         '
         Me.Apply_Button.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.Apply_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Apply_Button.DialogResult = System.Windows.Forms.DialogResult.None
         Me.Apply_Button.Location = New System.Drawing.Point(75, 3)
         Me.Apply_Button.Name = "Apply_Button"
         Me.Apply_Button.Size = New System.Drawing.Size(65, 21)

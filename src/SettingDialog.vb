@@ -9,6 +9,9 @@ Public Class SettingDialog
         CallExcept = 3
     End Enum
 
+    ' 直前の適用がゴーストの入力チェックで中止されたか
+    Private _applyCanceled As Boolean = False
+
     ''' <summary>
     ''' Shows or hides the dialog. Toggling TopMost on and off raises the window above others
     ''' without leaving it pinned on top.
@@ -50,10 +53,11 @@ Public Class SettingDialog
 
     ''' <summary>
     ''' Reuses the Apply handler so OK stores exactly what Apply stores, then hides and reloads
-    ''' every control from ConfigInfo.
+    ''' every control from ConfigInfo. When Apply stored nothing, the dialog stays open with the edits.
     ''' </summary>
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Me.Apply_Button_Click(sender, Nothing)
+        If _applyCanceled Then Return
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Visible = False
         Me.Initialize()
@@ -75,7 +79,8 @@ Public Class SettingDialog
     ''' file.
     ''' </summary>
     Private Sub Apply_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Apply_Button.Click
-        If Me.ConfigGhostControl1.InputCheckAndWarning = False Then
+        _applyCanceled = (Me.ConfigGhostControl1.InputCheckAndWarning = False)
+        If _applyCanceled Then
             Return
         End If
 

@@ -88,6 +88,7 @@ Partial Friend Class UC_Config_CallAction
 
             '[開く]ダイアログを表示する
             If ofd.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
+                ofd.Dispose()
                 Return
             End If
 

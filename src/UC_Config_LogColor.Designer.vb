@@ -9,6 +9,9 @@ Partial Class UC_Config_LogColor
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
+            If disposing AndAlso _ColoParetBMP IsNot Nothing Then
+                _ColoParetBMP.Dispose()
+            End If
         Finally
             MyBase.Dispose(disposing)
         End Try

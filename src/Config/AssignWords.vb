@@ -22,7 +22,7 @@ Namespace Config
             tt.Columns.Add("Value")
             tt.Values = lines
             tt.Save()
-
+            Return True
         End Function
         Friend Function Load(ByVal file As String) As Boolean
             Dim tt As New L3.TextTable(file)

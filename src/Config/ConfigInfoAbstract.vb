@@ -123,9 +123,11 @@ Namespace Config
         End Sub
 
         Friend Function GenerateMachingInfo(configInfo As ConfigInfo) As Boolean
+            Dim result As Boolean = True
             For Each callInfo As CallInfo In Me.InfoList
-                callInfo.GenerateMachingInfo(configInfo)
+                If Not callInfo.GenerateMachingInfo(configInfo) Then result = False
             Next
+            Return result
         End Function
 
         ''' <summary>

@@ -51,23 +51,21 @@ Public Class GhostInfo
     ''' </summary>
     Public Sub Load()
 
-        Dim buffer As New Text.StringBuilder("")
+        Dim buffer As New Text.StringBuilder(256)
 
         '''' 切り替えキャンセル
         Declares.GetPrivateProfileString("Ghost", "CancelSwitchTop", "0", buffer, 256, _configFilePath)
         CancelSwitchTop = StringToBoolean(buffer.ToString)
 
-        buffer = New Text.StringBuilder("")
+        buffer = New Text.StringBuilder(256)
         Declares.GetPrivateProfileString("Ghost", "CancelSwitchBottom", "0", buffer, 256, _configFilePath)
         CancelSwitchBottom = StringToBoolean(buffer.ToString)
 
-        buffer = New Text.StringBuilder("")
-        ' The default here is "1", so a missing CancelSwitchLeft key loads as True even though the
-        ' field starts as False. The other three keys default to False.
-        Declares.GetPrivateProfileString("Ghost", "CancelSwitchLeft", "1", buffer, 256, _configFilePath)
+        buffer = New Text.StringBuilder(256)
+        Declares.GetPrivateProfileString("Ghost", "CancelSwitchLeft", "0", buffer, 256, _configFilePath)
         CancelSwitchLeft = StringToBoolean(buffer.ToString)
 
-        buffer = New Text.StringBuilder("")
+        buffer = New Text.StringBuilder(256)
         Declares.GetPrivateProfileString("Ghost", "CancelSwitchRight", "0", buffer, 256, _configFilePath)
         CancelSwitchRight = StringToBoolean(buffer.ToString)
 

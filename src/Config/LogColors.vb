@@ -13,12 +13,12 @@ Namespace Config
     Friend DetectColors As List(Of String)
 
     ''' <summary>
-    ''' Normalizes to "#" plus the given digits, drops invalid or already known colors, then appends
-    ''' to DetectColors and rewrites the whole detect-color file.
+    ''' Normalizes to "#" plus the lowercase digits as Load does, drops invalid or already known
+    ''' colors, then appends to DetectColors and rewrites the whole detect-color file.
     ''' </summary>
     Friend Sub AddDetectColor(ByVal rgb As String)
       '' 余計な文字を削除する
-      rgb = "#" & rgb.Replace("#", "")
+      rgb = "#" & rgb.Trim.ToLower.Replace("#", "")
 
       '' RGB有効チェック
       If Not L3.Util.Colors.IsRGB(rgb) Then
@@ -55,9 +55,12 @@ Namespace Config
         row.Add("RGB", d)
         tt.Values.Add(row)
       Next
-      tt.Save()
-      ' The flag is cleared only after Save returns; if Save throws, later calls just enqueue.
-      _isBusyDetectColorSave = False
+      Try
+        tt.Save()
+      Finally
+        ' Cleared even when Save throws, so later calls write again.
+        _isBusyDetectColorSave = False
+      End Try
     End Sub
 
     ''' <summary>

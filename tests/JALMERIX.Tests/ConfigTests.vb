@@ -104,6 +104,35 @@ Public Class ConfigTests
     End Sub
 
     <Fact>
+    Public Sub ConfigFormApplyAndOk_SaveFailureKeepsTheFormAndStagedSounds()
+        TaskTrayHandler.ConfigFormShow()
+        Dim form As ConfigForm = GlobalVar.ConfigForm
+        Dim staged As String = IO.Path.Combine(Define.Path.TmpSoundDir, "staged.wav")
+        Try
+            IO.File.WriteAllText(staged, "RIFF")
+            ' 適用：読み直した設定が生き、作業用の設定は編集を続けても生きない
+            form.Invoke(New Action(Sub() form.Apply_Button.PerformClick()))
+            Assert.NotSame(Field(form, "_tempConfigInfo"), GlobalVar.ConfigInfo)
+
+            ' サウンドフォルダが消えていて保存に失敗したOK：メッセージの後も閉じず、保留の音声ファイルも残す
+            IO.Directory.Delete(Define.Path.SoundDir, True)
+            Dim ok As IAsyncResult = form.BeginInvoke(New Action(Sub() form.OK_Button.PerformClick()))
+            Dim box As Form = Nothing
+            WaitFor("the error message", Function()
+                                              box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                                              Return box IsNot Nothing
+                                          End Function)
+            box.Invoke(New Action(Sub() box.Close()))
+            form.EndInvoke(ok)
+            Assert.True(IO.File.Exists(staged))
+            Assert.False(form.IsDisposed)
+        Finally
+            If Not form.IsDisposed Then form.Invoke(New Action(Sub() form.Cancel_Button.PerformClick()))
+            L3.Util.CreateDirectory(Define.Path.SoundDir)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EditPanels_TakeWhatTheUserTyped()
         ' 正規表現 clears and locks the wildcard box.
         Dim keywordTab As New UC_Config_Keyword
