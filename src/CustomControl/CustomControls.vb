@@ -371,7 +371,7 @@ Public Class MyRichTextBox
         Private Shared Function GetScrollPos(ByVal hWnd As IntPtr, ByVal nbar As Int16) As Integer
         End Function
         <DllImport("user32.dll", SetLastError:=True, ExactSpelling:=True, CharSet:=CharSet.Ansi)> _
-        Private Shared Function SetScrollPos(ByVal hWnd As IntPtr, ByVal nbar As Int16, ByRef pos As Integer) As Integer
+        Private Shared Function SetScrollPos(ByVal hWnd As IntPtr, ByVal nbar As Integer, ByVal pos As Integer, ByVal redraw As Boolean) As Integer
         End Function
         <DllImport("user32.dll", SetLastError:=True, ExactSpelling:=True, CharSet:=CharSet.Ansi)> _
         Private Shared Function GetScrollRange(ByVal hWnd As IntPtr, ByVal nbar As Int16, ByRef minimum As Integer, ByRef maximum As Integer) As Boolean

@@ -353,8 +353,8 @@ EXPORT int GetScrollPos(void *hWnd, int nBar)
     return 0;
 }
 
-/* The program declares the position ByRef; the previous position, 0, is returned. */
-EXPORT int SetScrollPos(void *hWnd, int nBar, int *pos)
+/* Nothing is scrolled; the previous position, 0, is returned. */
+EXPORT int SetScrollPos(void *hWnd, int nBar, int nPos, int bRedraw)
 {
     return 0;
 }
