@@ -174,7 +174,7 @@ Public Class CC_RichTextBox
                 Me.Rtf = Me._RTFConverter.GetRTF()
 
             Catch ex As Exception
-                L3.Logger.Log(999, ex.ToString)
+                L3.Logger.Log(LogLevels.ErrorLog, ex.ToString)
                 result = False
             End Try
         End If
@@ -235,7 +235,7 @@ Public Class CC_RichTextBox
         Dim c As Color = L3.Util.Colors.RGBtoColor(logRGB, False)
         Dim nest As Integer = 0
         ' SelectionHangingIndent is in pixels, 7 per byte: a 6-byte leftPart gives 42.
-        nest = CType(System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(leftPart) * 7, Integer)
+        nest = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(leftPart) * 7
         Dim split As String() = rightPart.Split(New Char() {vbCr})
 
         If TextLength > 0 Then
@@ -262,7 +262,7 @@ Public Class CC_RichTextBox
                 Me.AppendText(vbCrLf)
                 ' Lines after a CR start nest pixels in, in line with the text after the left
                 ' part. The LF of a CRLF is removed from them.
-                Me.SelectionIndent = CType(nest, Integer)
+                Me.SelectionIndent = nest
                 Me.SelectionColor = c
                 Me.AppendText(split(i).Replace(vbLf, ""))
             Next
