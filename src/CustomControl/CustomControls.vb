@@ -382,10 +382,10 @@ Public Class MyRichTextBox
         End Function
 
         Public Shared Sub ScrollToTop(ByRef control As System.Windows.Forms.Control)
-            SendMessageA(control.Handle, &H115, 6, 0)
+            SendMessageA(control.Handle, WM.WM_VSCROLL, WM_VSCROLL_SB.SB_TOP, 0)
         End Sub
         Public Shared Sub ScrollToBottom(ByRef control As System.Windows.Forms.Control)
-            SendMessageA(control.Handle, &H115, 7, 0)
+            SendMessageA(control.Handle, WM.WM_VSCROLL, WM_VSCROLL_SB.SB_BOTTOM, 0)
         End Sub
         Public Shared Function IsTop(ByRef control As System.Windows.Forms.Control) As Boolean
             Return 0 = Common.ScrollBar.GetVScrollPos(control)
@@ -397,7 +397,7 @@ Public Class MyRichTextBox
             Dim scrollPos As Integer = 0
 
             height = control.ClientSize.Height
-            ScrollBarControl.GetScrollRange(control.Handle, 1, min, max)
+            ScrollBarControl.GetScrollRange(control.Handle, Direction.Vertical, min, max)
             scrollPos = ScrollBarControl.GetVScrollPos(control)
             ' The view counts as at the bottom when the range end lies within one client
             ' height of the current position. With no scroll range, max stays 0 and the result
@@ -419,12 +419,10 @@ Public Class MyRichTextBox
         End Function
         Public Shared Function SetVScrollPos(ByRef control As System.Windows.Forms.Control, ByVal pos As Integer) As Integer
             Try
-                Dim ret As Integer
                 ' The low word carries SB_THUMBPOSITION and the high word carries the
                 ' position. For example, pos 3 gives 4 Or &H30000 = &H30004. Only the low 16
                 ' bits of pos reach the high word.
-                ret = SendMessageA(control.Handle, WM.WM_VSCROLL, WM_VSCROLL_SB.SB_THUMBPOSITION Or pos << 16, CType(IntPtr.Zero, Int32))
-                Return ret
+                Return SendMessageA(control.Handle, WM.WM_VSCROLL, WM_VSCROLL_SB.SB_THUMBPOSITION Or pos << 16, CType(IntPtr.Zero, Int32))
             Catch ex As Exception
                 Return 0
             End Try
