@@ -13,14 +13,14 @@ Namespace Common
 
             Dim rgb As Color = Nothing
             Try
-                Dim r As Integer
+                Dim b As Integer
                 Dim g As Integer
-                Dim b As Integer = Integer.Parse(rrggbb.Substring(0, 2), System.Globalization.NumberStyles.HexNumber)
+                Dim r As Integer = Integer.Parse(rrggbb.Substring(0, 2), System.Globalization.NumberStyles.HexNumber)
                 g = Integer.Parse(rrggbb.Substring(2, 2), System.Globalization.NumberStyles.HexNumber)
-                r = Integer.Parse(rrggbb.Substring(4, 2), System.Globalization.NumberStyles.HexNumber)
+                b = Integer.Parse(rrggbb.Substring(4, 2), System.Globalization.NumberStyles.HexNumber)
                 ' FromArgb takes red, green, blue in that order, so the first pair becomes red:
                 ' "ff8000" gives R=255, G=128, B=0.
-                rgb = Color.FromArgb(b, g, r)
+                rgb = Color.FromArgb(r, g, b)
             Catch ex As Exception
                 rgb = Nothing
             End Try
