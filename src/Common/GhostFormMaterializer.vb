@@ -406,17 +406,17 @@ Friend Class GhostFormMaterializer
             ' Over an enabled pause strip, the form is restored and the leave flag is cleared, so
             ' the next re-entry does not fade.
             If (currentMouseArea = eMouseArea.OnForm) AndAlso (Me.IsOnPauseSwitch(currentPoint)) Then
-                Me.GhostStarter(1.0F)
+                Me.GhostStarter(OPACITY_LIMIT_MAX)
                 Me._IsMouseLeaved = False
 
             ElseIf (prevMouseArea <> eMouseArea.OutOfMargin) And _
                 (currentMouseArea = eMouseArea.OutOfMargin) Then
-                Me.GhostStarter(1.0F)
+                Me.GhostStarter(OPACITY_LIMIT_MAX)
                 Me._IsMouseLeaved = True
 
             ElseIf (prevMouseArea = eMouseArea.OnForm) And _
                 (currentMouseArea = eMouseArea.OnMargin) Then
-                Me.GhostStarter(1.0F)
+                Me.GhostStarter(OPACITY_LIMIT_MAX)
 
             ElseIf (prevMouseArea <> eMouseArea.OnForm) And _
                 (currentMouseArea = eMouseArea.OnForm) Then
