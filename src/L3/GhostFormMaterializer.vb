@@ -316,7 +316,7 @@ Namespace L3
         ''' Each flagged edge is a 16 pixel strip inside the form; corners belong to two strips.
         ''' </summary>
         Private Function IsOnPauseSwitch(ByVal point As Point) As Boolean
-            Dim bool As Boolean = False
+            Dim inSector As Boolean = False
             Dim top As Integer = 0
             Dim left As Integer = 0
             Dim height As Integer = 0
@@ -327,8 +327,8 @@ Namespace L3
                 left = TargetForm.Left
                 height = DEFAULT_MOUSE_ON_BORDER_WIDTH
                 width = TargetForm.Width
-                bool = IsOnRectangle(point, New Rectangle(left, top, width, height))
-                If bool Then Return True
+                inSector = IsOnRectangle(point, New Rectangle(left, top, width, height))
+                If inSector Then Return True
             End If
 
             If (PauseSwitch And ePauseSwitch.Left) = ePauseSwitch.Left Then
@@ -336,8 +336,8 @@ Namespace L3
                 left = TargetForm.Left
                 height = TargetForm.Height
                 width = DEFAULT_MOUSE_ON_BORDER_WIDTH
-                bool = IsOnRectangle(point, New Rectangle(left, top, width, height))
-                If bool Then Return True
+                inSector = IsOnRectangle(point, New Rectangle(left, top, width, height))
+                If inSector Then Return True
             End If
 
             If (PauseSwitch And ePauseSwitch.Bottom) = ePauseSwitch.Bottom Then
@@ -345,8 +345,8 @@ Namespace L3
                 left = TargetForm.Left
                 height = DEFAULT_MOUSE_ON_BORDER_WIDTH
                 width = TargetForm.Width
-                bool = IsOnRectangle(point, New Rectangle(left, top, width, height))
-                If bool Then Return True
+                inSector = IsOnRectangle(point, New Rectangle(left, top, width, height))
+                If inSector Then Return True
             End If
 
             If (PauseSwitch And ePauseSwitch.Right) = ePauseSwitch.Right Then
@@ -354,8 +354,8 @@ Namespace L3
                 left = TargetForm.Left + TargetForm.Width - DEFAULT_MOUSE_ON_BORDER_WIDTH
                 height = TargetForm.Height
                 width = DEFAULT_MOUSE_ON_BORDER_WIDTH
-                bool = IsOnRectangle(point, New Rectangle(left, top, width, height))
-                If bool Then Return True
+                inSector = IsOnRectangle(point, New Rectangle(left, top, width, height))
+                If inSector Then Return True
             End If
 
             Return False
