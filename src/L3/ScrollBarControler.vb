@@ -85,14 +85,14 @@ Namespace L3
 
 		Friend Shared Function IsBottom(ByRef control As Control) As Boolean ' 最下部か
 			Const Vertical As Integer = 1
-			Dim ihscroll As Integer = 0, ivscroll As Integer = 0, iclientheight As Integer = 0, max As Integer = 0
+			Dim iminimum As Integer = 0, imaximum As Integer = 0, iclientheight As Integer = 0, iposition As Integer = 0
 			iclientheight = control.ClientSize.Height
-			' ihscroll receives the range minimum and is not used. ivscroll receives the maximum.
-			Call GetScrollRange(control.Handle, Vertical, ihscroll, ivscroll)
-			max = GetScrollPos(control.Handle, 1)
+			' iminimum is not used.
+			Call GetScrollRange(control.Handle, Vertical, iminimum, imaximum)
+			iposition = GetScrollPos(control.Handle, Vertical)
 			' e.g. maximum 500, client height 300, position 200 gives 500 <= 500, so it counts as
 			' bottom.
-			Return (ivscroll <= iclientheight + max)
+			Return (imaximum <= iclientheight + iposition)
 		End Function
 
 		Friend Shared Function GetVScrollPos(ByRef control As Control) As Integer '現在位置
@@ -115,12 +115,11 @@ Namespace L3
 
 		Friend Shared Function SetVScrollPos(ByRef control As Control, ByVal pos As Integer) As Integer '絶対指定スクロール
 			Dim ret As Integer = Nothing
-			Dim WM_VSCROLL_SB_THUMBPOSITION As Integer = 4
 
 			Try
 				' The action goes in the low word and pos in the high word, e.g. pos 10 gives 4 Or
 				' &HA0000 = &HA0004. This packing keeps only 16 bits of pos.
-				ret = SendMessageA(control.Handle, WM.WM_VSCROLL, WM_VSCROLL_SB_THUMBPOSITION Or (pos << &H10), Nothing)
+				ret = SendMessageA(control.Handle, WM.WM_VSCROLL, WM_VSCROLL_SB.SB_THUMBPOSITION Or (pos << &H10), Nothing)
 				Return (ret)
 			Catch e As Exception
 				' Nothing for an Integer is 0, so a failure returns 0.
