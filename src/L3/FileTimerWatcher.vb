@@ -83,21 +83,21 @@ Class FileTimerWatcher
 
         'ファイルが作成または変更された場合
         If IsNotifyCreated OrElse IsNotifyUpdated Then
-            For Each before As KeyValuePair(Of String, Integer) In _fileList
+            For Each after As KeyValuePair(Of String, Integer) In _fileList
                 'ファイルが作成された場合
                 If IsNotifyCreated Then
-                    If Not befList.ContainsKey(before.Key) Then
-                        LogDetectionEventAsync("Created", before.Key)
+                    If Not befList.ContainsKey(after.Key) Then
+                        LogDetectionEventAsync("Created", after.Key)
                     End If
                 End If
                 'ファイルが変更された場合
                 If IsNotifyUpdated Then
-                    If befList.ContainsKey(before.Key) Then
+                    If befList.ContainsKey(after.Key) Then
                         ' Only a change in length counts as an update; a rewrite that keeps the
                         ' same size is not reported.
-                        If before.Value <> befList.Item(before.Key) Then
+                        If after.Value <> befList.Item(after.Key) Then
 
-                            LogDetectionEventAsync("Updated", before.Key)
+                            LogDetectionEventAsync("Updated", after.Key)
                         End If
                     End If
                 End If
@@ -106,9 +106,9 @@ Class FileTimerWatcher
 
         'ファイルが削除された場合
         If IsNotifyDeleted Then
-            For Each after As KeyValuePair(Of String, Integer) In befList
-                If Not _fileList.ContainsKey(after.Key) Then
-                    LogDetectionEventAsync("Deleted", after.Key)
+            For Each before As KeyValuePair(Of String, Integer) In befList
+                If Not _fileList.ContainsKey(before.Key) Then
+                    LogDetectionEventAsync("Deleted", before.Key)
                 End If
             Next
         End If
