@@ -27,8 +27,8 @@ Friend Class ConfigForm
 
     Private Sub ConfigForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Formのタイトルへバージョン情報を追記する()
-        If "5.0.0.0".Length > 0 Then
-            Me.Text = String.Format("{0} v{1}", Me.Text, "5.0.0.0")
+        If Define.Product.ProductVersion.Length > 0 Then
+            Me.Text = String.Format("{0} v{1}", Me.Text, Define.Product.ProductVersion)
         End If
 
         _formInfoKeeper = New FormInfoKeeper(Me, Define.Path.AppIniFilePath(), "ConfigForm")
