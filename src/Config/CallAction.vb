@@ -54,8 +54,7 @@ Namespace Config
             dic.SetValue("AlertDialog", Me.AlertDialog)
             dic.SetValue("DolActive", Me.DolActive)
 
-            Dim result As Dictionary(Of String, String) = dic.Dictionary
-            Return result
+            Return dic.Dictionary
         End Function
 
         ''' <summary>

@@ -306,7 +306,6 @@ Namespace Config
 
         Friend Function Serialize() As Dictionary(Of String, String)
             Dim dic As New L3.DictionaryHandler
-            Dim result As Dictionary(Of String, String)
 
             dic.SetValue("KeywordType", CInt(Me.KeywordType))
             dic.SetValue("IsValid", Me.IsValid)
@@ -319,8 +318,7 @@ Namespace Config
             dic.SetValue("LogTalker", Me.LogTalker)
             dic.SetValue("LogMessage", Me.LogMessage)
 
-            result = dic.Dictionary
-            Return result
+            Return dic.Dictionary
         End Function
 
         ''' <summary>
@@ -440,15 +438,13 @@ Namespace Config
 
             For Each kw As Keyword In Me.TargetKeywords
                 serializedInfo = kw.Serialize
-                ' "0" and "1" must equal the target and exception values that AddSerializedRecord
-                ' maps back through Keyword.eKeywordType.
-                serializedInfo("KeywordType") = "0"
+                serializedInfo("KeywordType") = CStr(CInt(Keyword.eKeywordType.Target))
                 tt.Values.Add(serializedInfo)
             Next
 
             For Each kw As Keyword In Me.ExceptKeywords
                 serializedInfo = kw.Serialize
-                serializedInfo("KeywordType") = "1"
+                serializedInfo("KeywordType") = CStr(CInt(Keyword.eKeywordType.Exception))
                 tt.Values.Add(serializedInfo)
             Next
 
