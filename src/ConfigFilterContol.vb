@@ -69,7 +69,7 @@ Public Class ConfigFilterContol
         Me.MessageTextBox.Text = ""
         ' Index 0 means all log types. When the index changes,
         ' LogTypeComboBox_SelectedIndexChanged also re-enables the speaker box.
-        Me.LogTypeComboBox.SelectedIndex = 0
+        Me.LogTypeComboBox.SelectedIndex = EnumLogType.All
 
         Me.MatchPartRadioButton.Checked = True
         Me.WildCardCheckBox.Checked = False
@@ -426,29 +426,28 @@ Public Class ConfigFilterContol
         Dim rgb As String = Me.ColorLabel.Text
         Dim type As DOL.LogFilter.EnumFilterType = Me.SelectedFilterType
         Dim logType As LogFilter.EnumLogType
-        Dim [partial] As LogFilter.EnumMatchType
+        Dim matchType As LogFilter.EnumMatchType
         Dim talker As String = Me.TalkerTextBox.Text.Trim()
         ' Unlike the speaker, the message is not trimmed, so leading and trailing spaces are kept
         ' in the rule.
         Dim message As String = Me.MessageTextBox.Text
-        Dim wordFilter As Boolean = False
-        Dim _CallSound As String = String.Empty
-        Dim filter As LogFilter
+        Dim matchWithWildcard As Boolean = False
+        Dim callSound As String = String.Empty
 
         If rgb = "------" Then
             rgb = ""
         End If
 
         Select Case Me.LogTypeComboBox.SelectedIndex
-            Case 0
+            Case EnumLogType.All
                 logType = LogFilter.EnumLogType.All
-            Case 1
+            Case EnumLogType.Chat
                 logType = LogFilter.EnumLogType.Chat
-            Case 2
+            Case EnumLogType.Recv
                 logType = LogFilter.EnumLogType.Recv
-            Case 3
+            Case EnumLogType.Send
                 logType = LogFilter.EnumLogType.Send
-            Case 4
+            Case EnumLogType.Log
                 logType = LogFilter.EnumLogType.Log
             Case Else
                 logType = LogFilter.EnumLogType.All
@@ -458,29 +457,28 @@ Public Class ConfigFilterContol
         ' value.
         Select Case True
             Case Me.MatchPartRadioButton.Checked
-                [partial] = LogFilter.EnumMatchType.Part
+                matchType = LogFilter.EnumMatchType.Part
 
             Case Me.MatchLeftRadioButton.Checked
-                [partial] = LogFilter.EnumMatchType.Left
+                matchType = LogFilter.EnumMatchType.Left
 
             Case Me.MatchRegexRadioButton.Checked
-                [partial] = LogFilter.EnumMatchType.Regex
+                matchType = LogFilter.EnumMatchType.Regex
 
         End Select
 
-        wordFilter = Me.WildCardCheckBox.Checked
+        matchWithWildcard = Me.WildCardCheckBox.Checked
 
         ' Visible is false while SoundSelectPanel is hidden, so a sound is stored only in call
         ' mode on the target tab. Elsewhere the filter gets an empty sound.
         If Me.SoundComboBox.Enabled And Me.SoundComboBox.Visible Then
             If Me.SoundComboBox.Text <> CON_CALL_SOUND_NONE Then
-                _CallSound = Me.SoundComboBox.Text
+                callSound = Me.SoundComboBox.Text
             End If
         End If
 
         ' New filters always start enabled.
-        filter = New LogFilter(type, True, rgb, logType, talker, message, [partial], wordFilter, _CallSound)
-        Return filter
+        Return New LogFilter(type, True, rgb, logType, talker, message, matchType, matchWithWildcard, callSound)
 
     End Function
 
@@ -758,13 +756,13 @@ Public Class ConfigFilterContol
         ' Index 3 (Tell sent) holds the recipient rather than the sender. Index 4 (Log) keeps
         ' whatever label was set before.
         Select Case Me.LogTypeComboBox.SelectedIndex
-            Case 0
+            Case EnumLogType.All
                 Me.TalkerLabel.Text = "発信者"
-            Case 1
+            Case EnumLogType.Chat
                 Me.TalkerLabel.Text = "発信者"
-            Case 2
+            Case EnumLogType.Recv
                 Me.TalkerLabel.Text = "発信者"
-            Case 3
+            Case EnumLogType.Send
                 Me.TalkerLabel.Text = "発信先"
             Case Else
 
