@@ -257,18 +257,18 @@ Partial Friend Class UC_Config_CallAction
     ''' </summary>
     ''' <returns>アクション設定</returns>
     Friend Function GetCallAction() As Config.CallAction
-        Dim actionCallMy As New Config.CallAction
-        actionCallMy.LogIsBold = logBoldCheckBox.Checked
-        actionCallMy.Sound1Use = Sound1CheckBox.Checked
+        Dim callAction As New Config.CallAction
+        callAction.LogIsBold = logBoldCheckBox.Checked
+        callAction.Sound1Use = Sound1CheckBox.Checked
         ' The saved value is the displayed name; an empty string means no sound was chosen.
-        actionCallMy.Sound1File = Sound1ComboBox.Text
-        actionCallMy.Sound2Use = Sound2CheckBox.Checked
-        actionCallMy.Sound2File = Sound2ComboBox.Text
-        actionCallMy.ScreenSaverCancel = ScreenSaverCancelCheckBox.Checked
-        actionCallMy.NoticePopup = NoticePopupCheckBox.Checked
-        actionCallMy.AlertDialog = AlertDialogCheckBox.Checked
-        actionCallMy.DolActive = DolActiveCheckBox.Checked
-        Return actionCallMy
+        callAction.Sound1File = Sound1ComboBox.Text
+        callAction.Sound2Use = Sound2CheckBox.Checked
+        callAction.Sound2File = Sound2ComboBox.Text
+        callAction.ScreenSaverCancel = ScreenSaverCancelCheckBox.Checked
+        callAction.NoticePopup = NoticePopupCheckBox.Checked
+        callAction.AlertDialog = AlertDialogCheckBox.Checked
+        callAction.DolActive = DolActiveCheckBox.Checked
+        Return callAction
     End Function
 
     ''' <summary>
