@@ -51,7 +51,7 @@ Public Class UC_Config_Keyword
         '--------------------------------------------------
         ColorComboBox.Items.Clear()
 
-        For Each keyValue As KeyValuePair(Of String, String) In _colorInfo.COLORS
+        For Each keyValue As KeyValuePair(Of String, String) In _colorInfo.Colors
             ColorComboBox.AddItem(keyValue.Key, Color.Black, L3.Util.Colors.RGBtoColor(keyValue.Value, True))
         Next
 
@@ -106,7 +106,7 @@ Public Class UC_Config_Keyword
         LogTypeComboBox.Items.Add(LOGTYPE_TELL_SEND)
         LogTypeComboBox.Items.Add(LOGTYPE_LOG)
 
-        MessageMatchTypeComboBox.SelectedIndex = 0
+        MessageMatchTypeComboBox.SelectedIndex = MESSAGE_MATCH_INDEX_PART
 
         Me.MenuContextMenu.MenuItems.Clear()
         Me.MenuContextMenu.MenuItems.Add(Me.MenuToValidMenuItem)
@@ -274,7 +274,7 @@ Public Class UC_Config_Keyword
         If _colorInfo Is Nothing Then Return
 
         '色
-        For Each keyValue As KeyValuePair(Of String, String) In _colorInfo.COLORS
+        For Each keyValue As KeyValuePair(Of String, String) In _colorInfo.Colors
             ColorComboBox.AddItem(keyValue.Key, Color.Black, L3.Util.Colors.RGBtoColor(keyValue.Value, True))
         Next
 
@@ -332,7 +332,7 @@ Public Class UC_Config_Keyword
         TalkerTextbox.Text = ""
         MessageTextbox.Text = ""
 
-        MessageMatchTypeComboBox.SelectedIndex = 0
+        MessageMatchTypeComboBox.SelectedIndex = MESSAGE_MATCH_INDEX_PART
         WildCardCheckBox.Checked = False
     End Sub
 
