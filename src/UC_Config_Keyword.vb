@@ -98,7 +98,7 @@ Public Class UC_Config_Keyword
     End Function
 
 
-    Private Sub UC_Config_ReplaceWord_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub UC_Config_Keyword_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LogTypeComboBox.Items.Clear()
         LogTypeComboBox.Items.Add(LOGTYPE_BLANK)
         LogTypeComboBox.Items.Add(LOGTYPE_CHAT)
@@ -317,7 +317,7 @@ Public Class UC_Config_Keyword
 
     End Sub
 
-    Private Sub MatchLeftRadioButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MessageMatchTypeComboBox.SelectedIndexChanged
+    Private Sub MessageMatchTypeComboBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MessageMatchTypeComboBox.SelectedIndexChanged
         If MessageMatchTypeComboBox.SelectedIndex = MESSAGE_MATCH_INDEX_REGEX Then
             WildCardCheckBox.Checked = False
             WildCardCheckBox.Enabled = False
