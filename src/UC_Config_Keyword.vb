@@ -51,7 +51,7 @@ Public Class UC_Config_Keyword
         '--------------------------------------------------
         ColorComboBox.Items.Clear()
 
-        For Each keyValue As KeyValuePair(Of String, String) In _colorInfo.COLORS
+        For Each keyValue As KeyValuePair(Of String, String) In _colorInfo.Colors
             ColorComboBox.AddItem(keyValue.Key, Color.Black, L3.Util.Colors.RGBtoColor(keyValue.Value, True))
         Next
 
@@ -98,7 +98,7 @@ Public Class UC_Config_Keyword
     End Function
 
 
-    Private Sub UC_Config_ReplaceWord_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub UC_Config_Keyword_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LogTypeComboBox.Items.Clear()
         LogTypeComboBox.Items.Add(LOGTYPE_BLANK)
         LogTypeComboBox.Items.Add(LOGTYPE_CHAT)
@@ -106,7 +106,7 @@ Public Class UC_Config_Keyword
         LogTypeComboBox.Items.Add(LOGTYPE_TELL_SEND)
         LogTypeComboBox.Items.Add(LOGTYPE_LOG)
 
-        MessageMatchTypeComboBox.SelectedIndex = 0
+        MessageMatchTypeComboBox.SelectedIndex = MESSAGE_MATCH_INDEX_PART
 
         Me.MenuContextMenu.MenuItems.Clear()
         Me.MenuContextMenu.MenuItems.Add(Me.MenuToValidMenuItem)
@@ -274,7 +274,7 @@ Public Class UC_Config_Keyword
         If _colorInfo Is Nothing Then Return
 
         '色
-        For Each keyValue As KeyValuePair(Of String, String) In _colorInfo.COLORS
+        For Each keyValue As KeyValuePair(Of String, String) In _colorInfo.Colors
             ColorComboBox.AddItem(keyValue.Key, Color.Black, L3.Util.Colors.RGBtoColor(keyValue.Value, True))
         Next
 
@@ -317,7 +317,7 @@ Public Class UC_Config_Keyword
 
     End Sub
 
-    Private Sub MatchLeftRadioButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MessageMatchTypeComboBox.SelectedIndexChanged
+    Private Sub MessageMatchTypeComboBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MessageMatchTypeComboBox.SelectedIndexChanged
         If MessageMatchTypeComboBox.SelectedIndex = MESSAGE_MATCH_INDEX_REGEX Then
             WildCardCheckBox.Checked = False
             WildCardCheckBox.Enabled = False
@@ -332,7 +332,7 @@ Public Class UC_Config_Keyword
         TalkerTextbox.Text = ""
         MessageTextbox.Text = ""
 
-        MessageMatchTypeComboBox.SelectedIndex = 0
+        MessageMatchTypeComboBox.SelectedIndex = MESSAGE_MATCH_INDEX_PART
         WildCardCheckBox.Checked = False
     End Sub
 
