@@ -32,7 +32,7 @@ Public Class FormsLog
 End Class
 
 ''' <summary>
-''' The control bar and log window parts (issue 4), driven as the log handler drives them. Each
+''' The control bar and log window parts, driven as the log handler drives them. Each
 ''' test uses its own words and colours, since the windows keep every line.
 ''' </summary>
 Public Class FormsTests

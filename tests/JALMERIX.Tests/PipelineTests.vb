@@ -7,7 +7,7 @@ Imports JALMERIX
 Imports JALMERIX.DOL
 
 ''' <summary>
-''' The log pipeline (issue 3): reader, saver, timer rules and the forms, plus the colour helpers.
+''' The log pipeline: reader, saver, timer rules and the forms, plus the colour helpers.
 ''' </summary>
 Public Class PipelineTests
 
