@@ -82,7 +82,7 @@ Friend Class LogHandleThread
 
     Private Sub LogReader_ReadCompleted(LogLines As LogLines) Handles _logReader.ReadCompleted
 
-        L3.Logger.Log(20, "Start")
+        L3.Logger.Log(LogLevels.Method, "Start")
 
         '
         ' ログ取得完了イベント
@@ -94,7 +94,7 @@ Friend Class LogHandleThread
         '
         LogRecvProcedure(LogLines)
 
-        L3.Logger.Log(20, "End")
+        L3.Logger.Log(LogLevels.Method, "End")
     End Sub
 
 

@@ -127,7 +127,7 @@ Class LogReader
     End Sub
     Private Function ReadAppendedLog(ByVal path As String, ByVal isFromSavedFile As Boolean) As List(Of String)
 
-        L3.Logger.Log(20, "Start")
+        L3.Logger.Log(LogLevels.Method, "Start")
         Const CON_DOL_NEW_LIST_HUMAN_TO_STRING As String = "</BODY>"
         Dim returnLines As New List(Of String)
 
@@ -162,20 +162,20 @@ Class LogReader
                     Dim oneLine As String = sr.ReadLine()
                     If isLogBody = True Then
                         _headerLines.Add(oneLine)
-                        L3.Logger.Log(1, "[" & readIndex & "]" & oneLine.Replace(vbCrLf, ""))
+                        L3.Logger.Log(LogLevels.ReadLog, "[" & readIndex & "]" & oneLine.Replace(vbCrLf, ""))
                     End If
                     If oneLine.StartsWith(CON_DOL_NEW_LIST_HUMAN_TO_STRING) = True Then
                         isFooter = True
                     End If
                     If isFooter = True Then
                         _footerLines.Add(oneLine)
-                        L3.Logger.Log(1, "[" & readIndex & "]" & oneLine.Replace(vbCrLf, ""))
+                        L3.Logger.Log(LogLevels.ReadLog, "[" & readIndex & "]" & oneLine.Replace(vbCrLf, ""))
                         ' Footer lines are not counted, so _readLogCount stops before "</BODY>".
                         readIndex -= 1
                     End If
                     If isLogBody = False And isFooter = False Then
                         returnLines.Add(oneLine)
-                        L3.Logger.Log(1, "[" & readIndex & "]" & oneLine.Replace(vbCrLf, ""))
+                        L3.Logger.Log(LogLevels.ReadLog, "[" & readIndex & "]" & oneLine.Replace(vbCrLf, ""))
                         If isFromSavedFile = True Then
                             ' Saved-file lines matching the ignore pattern "<..>[..] *** " are not
                             ' counted, so the count holds only lines expected in the game log.
@@ -210,7 +210,7 @@ Class LogReader
                             Exit Do
                         End If
                         returnLines.Add(oneLine)
-                        L3.Logger.Log(1, oneLine.Replace(vbCrLf, ""))
+                        L3.Logger.Log(LogLevels.ReadLog, oneLine.Replace(vbCrLf, ""))
                     End If
 
 
@@ -225,7 +225,7 @@ Class LogReader
             _readLogCount = readIndex
 
         Catch ex As Exception
-            L3.Logger.Log(999, ex.ToString)
+            L3.Logger.Log(LogLevels.ErrorLog, ex.ToString)
             Throw ex
         Finally
             If sr IsNot Nothing Then
@@ -237,7 +237,7 @@ Class LogReader
                 fs.Close()
                 fs = Nothing
             End If
-            L3.Logger.Log(20, "End")
+            L3.Logger.Log(LogLevels.Method, "End")
         End Try
 
 

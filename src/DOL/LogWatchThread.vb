@@ -11,7 +11,7 @@ Class LogWatchThread
 #End Region
 #Region "コンストラクタ"
     Public Sub New()
-        L3.Logger.Log(30, "Start")
+        L3.Logger.Log(LogLevels.ClassNew, "Start")
 
 
         GlobalVar.LogHandleContainers = New Dictionary(Of String, LogHandleThread)
@@ -29,24 +29,24 @@ Class LogWatchThread
         Dim lastItem As String = String.Format("{0:yyyyMM}*.html", Date.Now)
         Dim nextMItem As String = String.Format("{0:yyyyMM}*.html", Date.Now.AddMonths(1))
         _FileTimerWatcer.Filter = String.Format("{0}|{1}|{2}", lastMItem, lastItem, nextMItem)
-        L3.Logger.Log(30, "End")
+        L3.Logger.Log(LogLevels.ClassNew, "End")
     End Sub
 #End Region
 #Region "メソッド"
     Friend Sub WatchStart()
-        L3.Logger.Log(20, "Start")
+        L3.Logger.Log(LogLevels.Method, "Start")
         _FileTimerWatcer.WatchStart()
-        L3.Logger.Log(20, "End")
+        L3.Logger.Log(LogLevels.Method, "End")
     End Sub
     Friend Sub WatchStop()
-        L3.Logger.Log(20, "Start")
+        L3.Logger.Log(LogLevels.Method, "Start")
         _FileTimerWatcer.WatchStop()
         ' The watcher is dropped here, so WatchStart cannot be called again on this instance.
         _FileTimerWatcer = Nothing
-        L3.Logger.Log(20, "End")
+        L3.Logger.Log(LogLevels.Method, "End")
     End Sub
     Private Sub FileTimerWatcer_FileUpdated(ByVal FullPath As String) Handles _FileTimerWatcer.FileCreated, _FileTimerWatcer.FileUpdated
-        L3.Logger.Log(50, "Start")
+        L3.Logger.Log(LogLevels.EventLog, "Start")
         Try
             Dim logHandleThread As LogHandleThread = Nothing
             If GlobalVar.LogHandleContainers.ContainsKey(FullPath) = False Then
@@ -67,10 +67,10 @@ Class LogWatchThread
                 logHandleThread.LogDetectProcedure()
             End If
         Catch ex As Exception
-            L3.Logger.Log(999, ex.ToString)
+            L3.Logger.Log(LogLevels.ErrorLog, ex.ToString)
             Throw ex
         Finally
-            L3.Logger.Log(50, "End")
+            L3.Logger.Log(LogLevels.EventLog, "End")
         End Try
 
     End Sub

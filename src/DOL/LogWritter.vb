@@ -43,7 +43,7 @@ Class LogWritter
 
 #Region "メソッド"
     Friend Sub WriteLines(ByVal lines As List(Of LogInfo))
-        L3.Logger.Log(20, "Start")
+        L3.Logger.Log(LogLevels.Method, "Start")
         Util.CreateDirectory(System.IO.Path.GetDirectoryName(_saveFilePath))
         If System.IO.File.Exists(_saveFilePath) = False Then
             ' StreamWriter defaults to UTF-8 without a byte order mark. WriteLine ends lines with
@@ -53,16 +53,16 @@ Class LogWritter
             writter.NewLine = vbCrLf
             For Each line As String In HeaderLines
                 writter.WriteLine(line)
-                L3.Logger.Log(2, line)
+                L3.Logger.Log(LogLevels.WriteLog, line)
             Next
             For Each logInfo As LogInfo In lines
                 Dim strLine As String = logInfo.LineHtmlDT
                 writter.WriteLine(strLine)
-                L3.Logger.Log(2, strLine)
+                L3.Logger.Log(LogLevels.WriteLog, strLine)
             Next
             For Each line As String In FooterLines
                 writter.WriteLine(line)
-                L3.Logger.Log(2, line)
+                L3.Logger.Log(LogLevels.WriteLog, line)
             Next
             writter.Close()
             writter.Dispose()
@@ -79,20 +79,20 @@ Class LogWritter
                 bytes = StringToBytes(strLine & vbCrLf)
                 fs.Write(bytes, 0, bytes.Length)
                 fs.Flush()
-                L3.Logger.Log(2, strLine)
+                L3.Logger.Log(LogLevels.WriteLog, strLine)
             Next
             For Each line As String In FooterLines
                 bytes = StringToBytes(line & vbCrLf)
                 fs.Write(bytes, 0, bytes.Length)
                 fs.Flush()
-                L3.Logger.Log(2, line)
+                L3.Logger.Log(LogLevels.WriteLog, line)
             Next
             fs.Close()
             fs.Dispose()
             fs = Nothing
         End If
 
-        L3.Logger.Log(20, "End")
+        L3.Logger.Log(LogLevels.Method, "End")
     End Sub
 
     Private Function StringToBytes(ByVal str As String) As Byte()
