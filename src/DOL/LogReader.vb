@@ -78,7 +78,7 @@ Class LogReader
             ' the current time, so only that line counts as live. The rest go out as first-read
             ' backlog with Date.MinValue. An empty log raises nothing.
             If readLines.Count > 0 Then
-                Dim strAppendLine As String = LogHandleThread.CreateOriginalLog("*** ログ監視開始")
+                Dim strAppendLine As String = LogHandleThread.CreateOriginalLog(OriginalLogHandler.CON_ORIGINAL_LOG_READSTART)
                 appendLines = New List(Of String)
                 appendLines.Add(strAppendLine)
                 appendLines.Add(readLines(readLines.Count - 1))

@@ -16,7 +16,7 @@ Class LogWatchThread
 
         GlobalVar.LogHandleContainers = New Dictionary(Of String, LogHandleThread)
         _FileTimerWatcer = New FileTimerWatcher
-        _FileTimerWatcer.Interval = 100
+        _FileTimerWatcer.Interval = Define.LogTimer.UpdateCheckInterval
         _FileTimerWatcer.IgnoreDirectoryNotExistsError = True
         _FileTimerWatcer.IsNotifyCreated = True
         _FileTimerWatcer.IsNotifyUpdated = True

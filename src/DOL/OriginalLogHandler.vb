@@ -21,7 +21,7 @@ Class OriginalLogHandler
 
 #Region "コンストラクタ"
     Friend Sub New()
-        _ThreadTimer.Interval = 100
+        _ThreadTimer.Interval = Define.LogTimer.OriginalLogInterval
     End Sub
 #End Region
 
@@ -215,7 +215,7 @@ ClearSignalingZone:
         If logInfo.Type <> LogInfo.eLogType.Log Then
             Return
         End If
-        If logInfo.Message.StartsWith("嵐が来ました！　帆を広げていると転覆してしまいます！") Then
+        If logInfo.Message.StartsWith(Define.SpecialLog.Word_Arashi_Start) Then
             Dim arashiDT As DateTime = logInfo.LogDateTimeDT
             ' The storm ends 2 minutes after its line.
             SetTime(arashiDT, arashiDT, 0, 2, 0)
@@ -230,22 +230,22 @@ ClearSignalingZone:
             LogQueueAppend(SignalInfo.eSignal.TarotStart, tarotEndDT)
             Return
         End If
-        If logInfo.Message.StartsWith("タロットの効果が切れました") Then
+        If logInfo.Message.StartsWith(Define.SpecialLog.Word_Tarot_End) Then
             LogQueueAppend(SignalInfo.eSignal.TarotEnd, Date.MinValue)
         End If
 
-        If logInfo.Message.StartsWith("ログアウトまで5秒") Then
+        If logInfo.Message.StartsWith(Define.SpecialLog.Word_Logout_Start) Then
             Dim logoutDT As DateTime = logInfo.LogDateTimeDT
             ' Logout is expected 5.4 seconds after this line.
             SetTime(logoutDT, logoutDT, 0, 0, 5, 400)
             LogQueueAppend(SignalInfo.eSignal.LogoutStart, logoutDT)
         End If
-        If logInfo.Message.StartsWith("ログアウトがキャンセルされました") = True Then
+        If logInfo.Message.StartsWith(Define.SpecialLog.Word_Logout_Cancel) = True Then
             LogQueueAppend(SignalInfo.eSignal.LogoutCancel, Date.MinValue)
             Return
         End If
 
-        If logInfo.Message.StartsWith("あと10分放置状態が続くと自動的にログアウトします") = True Then
+        If logInfo.Message.StartsWith(Define.SpecialLog.Word_Houchi_Start) = True Then
             Dim houchiDT As DateTime = logInfo.LogDateTimeDT
             ' The idle logout is expected 10 minutes 0.4 seconds after its warning.
             SetTime(houchiDT, houchiDT, 0, 10, 0, 400)
@@ -253,7 +253,7 @@ ClearSignalingZone:
             Return
         End If
 
-        If logInfo.Message.StartsWith("放置状態が解除されました") = True Then
+        If logInfo.Message.StartsWith(Define.SpecialLog.Word_Houchi_Cancel) = True Then
             LogQueueAppend(SignalInfo.eSignal.HouchiCancel, Date.MinValue)
             Return
         End If
