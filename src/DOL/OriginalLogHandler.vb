@@ -49,7 +49,7 @@ Class OriginalLogHandler
     ''' followed by its end or cancel in the same batch shows nothing.
     ''' </summary>
     Friend Sub ReadCommit()
-        Dim signaInfoTarget As SignalInfo = Nothing
+        Dim signalInfoArashi As SignalInfo = Nothing
         Dim signalInfoTarot As SignalInfo = Nothing
         Dim signalInfoEnd As SignalInfo = Nothing
         Dim signalInfoLogout As SignalInfo = Nothing
@@ -60,7 +60,7 @@ Class OriginalLogHandler
             signaInfo = _EventQueue.Dequeue
             Select Case signaInfo.Signal
                 Case SignalInfo.eSignal.ArashiStart
-                    signaInfoTarget = signaInfo
+                    signalInfoArashi = signaInfo
                 Case SignalInfo.eSignal.TarotStart
                     ' A new tarot clears any earlier effect signal. It is kept only if its end is
                     ' still ahead; SetTime has already turned a past end into Date.MinValue.
@@ -147,9 +147,9 @@ ClearSignalingZone:
             signalInfoEnd.EndTime = _DateTime_TarotEnd
             RaiseEvent SendSignal(signalInfoEnd)
         End If
-        If signaInfoTarget IsNot Nothing AndAlso signaInfoTarget.EndTime > Date.Now Then
-            _DateTime_ArashiEnd = signaInfoTarget.EndTime
-            RaiseEvent SendSignal(signaInfoTarget)
+        If signalInfoArashi IsNot Nothing AndAlso signalInfoArashi.EndTime > Date.Now Then
+            _DateTime_ArashiEnd = signalInfoArashi.EndTime
+            RaiseEvent SendSignal(signalInfoArashi)
             _ThreadTimer.TimerStart()
         End If
         If signalInfoLogout IsNot Nothing AndAlso signalInfoLogout.EndTime > Date.Now Then
@@ -170,18 +170,18 @@ ClearSignalingZone:
     ''' </summary>
     Dim _prevDT As DateTime = Date.MaxValue
     Private Sub _ThreadTimer_Tick() Handles _ThreadTimer.Tick
-        Dim nowDateTime As DateTime = _prevDT
-        Dim nowDateTime2 As DateTime = Date.Now
-        _prevDT = nowDateTime2
+        Dim prevDateTime As DateTime = _prevDT
+        Dim nowDateTime As DateTime = Date.Now
+        _prevDT = nowDateTime
         Dim last As Integer '秒数
         Dim time As DateTime
 
         ' Each check covers the span after the previous tick up to and including this one, so each
         ' time fires once however the ticks are spaced.
-        If IsTimeBetween(nowDateTime, _DateTime_Logout, nowDateTime2) Then
+        If IsTimeBetween(prevDateTime, _DateTime_Logout, nowDateTime) Then
             RaiseEvent SendOriginalLog("*** ログアウト")
-            If _DateTime_TarotEnd > nowDateTime2 Then
-                last = DateDiff(DateInterval.Second, nowDateTime2, _DateTime_TarotEnd)
+            If _DateTime_TarotEnd > nowDateTime Then
+                last = DateDiff(DateInterval.Second, nowDateTime, _DateTime_TarotEnd)
                 ' Remaining seconds are shown as a time of day, so 5400 seconds gives "1時間30分".
                 ' This holds only for spans under 24 hours, and a tarot end set 2h59m30s after its
                 ' line stays within that.
@@ -192,12 +192,12 @@ ClearSignalingZone:
             '前回のTickイベント〜今回のTickイベントの間に終了時刻があったらログアウト表示
         End If
 
-        If IsTimeBetween(nowDateTime, _DateTime_TarotLast10, nowDateTime2) Then
+        If IsTimeBetween(prevDateTime, _DateTime_TarotLast10, nowDateTime) Then
             RaiseEvent SendOriginalLog("*** タロット残り　約10分")
             '前回のTickイベント〜今回のTickイベントの間に終了時刻があったらタロット残り10分表示
         End If
 
-        If IsTimeBetween(nowDateTime, _DateTime_TarotLast2, nowDateTime2) Then
+        If IsTimeBetween(prevDateTime, _DateTime_TarotLast2, nowDateTime) Then
             RaiseEvent SendOriginalLog("*** タロット残り　約2分")
             '前回のTickイベント〜今回のTickイベントの間に終了時刻があったらタロット残り2分表示
         End If
