@@ -214,9 +214,9 @@ Namespace DOL
     Friend Function PadRight(ByVal expression As String, ByVal byteLength As String, Optional ByVal padChar As Char = " "c) As String
       Dim padLen As Integer
       Dim result As String = String.Empty
-      Dim s1 As Integer = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(expression)
+      Dim byteCount As Integer = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(expression)
       ' byteLength is a string converted with CDbl, so it must hold a number.
-      padLen = CDbl(byteLength) - s1
+      padLen = CDbl(byteLength) - byteCount
       If padLen <= 0 Then
         Return expression
       Else

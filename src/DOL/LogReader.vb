@@ -128,7 +128,7 @@ Class LogReader
     Private Function ReadAppendedLog(ByVal path As String, ByVal isFromSavedFile As Boolean) As List(Of String)
 
         L3.Logger.Log(LogLevels.Method, "Start")
-        Const CON_DOL_NEW_LIST_HUMAN_TO_STRING As String = "</BODY>"
+        Const CON_DOL_FOOTER_START As String = "</BODY>"
         Dim returnLines As New List(Of String)
 
 
@@ -164,7 +164,7 @@ Class LogReader
                         _headerLines.Add(oneLine)
                         L3.Logger.Log(LogLevels.ReadLog, "[" & readIndex & "]" & oneLine.Replace(vbCrLf, ""))
                     End If
-                    If oneLine.StartsWith(CON_DOL_NEW_LIST_HUMAN_TO_STRING) = True Then
+                    If oneLine.StartsWith(CON_DOL_FOOTER_START) = True Then
                         isFooter = True
                     End If
                     If isFooter = True Then
@@ -203,7 +203,7 @@ Class LogReader
                         sr.ReadLine()
                     Else
                         Dim oneLine As String = sr.ReadLine()
-                        If oneLine.StartsWith(CON_DOL_NEW_LIST_HUMAN_TO_STRING) = True Then
+                        If oneLine.StartsWith(CON_DOL_FOOTER_START) = True Then
                             ' "</BODY>" is not counted, so lines written in its place later are
                             ' picked up on the next read.
                             readIndex -= 1

@@ -98,10 +98,10 @@ Class LogWritter
     Private Function StringToBytes(ByVal str As String) As Byte()
 
         'UTF-8を表すEncodingオブジェクトを作成
-        Dim sjisEnc As Encoding = Encoding.GetEncoding("UTF-8")
+        Dim utf8Enc As Encoding = Encoding.GetEncoding("UTF-8")
         'UTF-8で文字列をバイト型配列に変換する
         Dim result() As Byte
-        result = sjisEnc.GetBytes(str)
+        result = utf8Enc.GetBytes(str)
 
         Return result
     End Function
