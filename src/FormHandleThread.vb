@@ -75,19 +75,19 @@ Partial Friend Class FormHandleThread
 
         ' タスクトレイのメニュー追加
         Dim caption As String = Nothing
-        Dim yy As String
-        Dim mm As String
-        Dim dd As String
-        Dim hh As String
+        Dim month As String
+        Dim day As String
+        Dim hour As String
+        Dim minute As String
 
         ' The name must be at least 14 characters or Substring throws. If characters 4 to 11 are
         ' "24051320" and ThreadSeqNo is 3, the caption is "[3] 24/05 13:20".
         Dim fileName As String = New IO.FileInfo(Me._WatchLogFilePath).Name.Substring(0, 14)
-        yy = fileName.Substring(4, 2)
-        mm = fileName.Substring(6, 2)
-        dd = fileName.Substring(8, 2)
-        hh = fileName.Substring(10, 2)
-        caption = String.Format("[{0}] {1}/{2} {3}:{4}", Me._ThreadSeqNo, yy, mm, dd, hh)
+        month = fileName.Substring(4, 2)
+        day = fileName.Substring(6, 2)
+        hour = fileName.Substring(8, 2)
+        minute = fileName.Substring(10, 2)
+        caption = String.Format("[{0}] {1}/{2} {3}:{4}", Me._ThreadSeqNo, month, day, hour, minute)
 
         ' The Open entry of this menu item calls TasktrayMenuItem_Clicked, which shows the control
         ' bar again.
