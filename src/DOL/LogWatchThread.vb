@@ -50,7 +50,6 @@ Class LogWatchThread
         Try
             Dim logHandleThread As LogHandleThread = Nothing
             If GlobalVar.LogHandleContainers.ContainsKey(FullPath) = False Then
-                Dim i As Integer = GlobalVar.ThreadSeqNo + 1
                 GlobalVar.ThreadSeqNo += 1
                 ' The key is added with Nothing before the handler exists. A notification for the
                 ' same path that arrives before the handler is stored finds Nothing and exits
