@@ -306,7 +306,7 @@ ClearSignalingZone:
         If targetTime = Date.MinValue Then
             Return False
         End If
-        If CBool(fromTime < targetTime) And CBool(targetTime <= toTime) Then Return True
+        If fromTime < targetTime And targetTime <= toTime Then Return True
         Return False
     End Function
 #End Region
