@@ -78,7 +78,7 @@ Class LogReader
             ' the current time, so only that line counts as live. The rest go out as first-read
             ' backlog with Date.MinValue. An empty log raises nothing.
             If readLines.Count > 0 Then
-                Dim strAppendLine As String = LogHandleThread.CreateOriginalLog("*** ログ監視開始")
+                Dim strAppendLine As String = LogHandleThread.CreateOriginalLog(OriginalLogHandler.CON_ORIGINAL_LOG_READSTART)
                 appendLines = New List(Of String)
                 appendLines.Add(strAppendLine)
                 appendLines.Add(readLines(readLines.Count - 1))
@@ -127,8 +127,8 @@ Class LogReader
     End Sub
     Private Function ReadAppendedLog(ByVal path As String, ByVal isFromSavedFile As Boolean) As List(Of String)
 
-        L3.Logger.Log(20, "Start")
-        Const CON_DOL_NEW_LIST_HUMAN_TO_STRING As String = "</BODY>"
+        L3.Logger.Log(LogLevels.Method, "Start")
+        Const CON_DOL_FOOTER_START As String = "</BODY>"
         Dim returnLines As New List(Of String)
 
 
@@ -162,20 +162,20 @@ Class LogReader
                     Dim oneLine As String = sr.ReadLine()
                     If isLogBody = True Then
                         _headerLines.Add(oneLine)
-                        L3.Logger.Log(1, "[" & readIndex & "]" & oneLine.Replace(vbCrLf, ""))
+                        L3.Logger.Log(LogLevels.ReadLog, "[" & readIndex & "]" & oneLine.Replace(vbCrLf, ""))
                     End If
-                    If oneLine.StartsWith(CON_DOL_NEW_LIST_HUMAN_TO_STRING) = True Then
+                    If oneLine.StartsWith(CON_DOL_FOOTER_START) = True Then
                         isFooter = True
                     End If
                     If isFooter = True Then
                         _footerLines.Add(oneLine)
-                        L3.Logger.Log(1, "[" & readIndex & "]" & oneLine.Replace(vbCrLf, ""))
+                        L3.Logger.Log(LogLevels.ReadLog, "[" & readIndex & "]" & oneLine.Replace(vbCrLf, ""))
                         ' Footer lines are not counted, so _readLogCount stops before "</BODY>".
                         readIndex -= 1
                     End If
                     If isLogBody = False And isFooter = False Then
                         returnLines.Add(oneLine)
-                        L3.Logger.Log(1, "[" & readIndex & "]" & oneLine.Replace(vbCrLf, ""))
+                        L3.Logger.Log(LogLevels.ReadLog, "[" & readIndex & "]" & oneLine.Replace(vbCrLf, ""))
                         If isFromSavedFile = True Then
                             ' Saved-file lines matching the ignore pattern "<..>[..] *** " are not
                             ' counted, so the count holds only lines expected in the game log.
@@ -203,14 +203,14 @@ Class LogReader
                         sr.ReadLine()
                     Else
                         Dim oneLine As String = sr.ReadLine()
-                        If oneLine.StartsWith(CON_DOL_NEW_LIST_HUMAN_TO_STRING) = True Then
+                        If oneLine.StartsWith(CON_DOL_FOOTER_START) = True Then
                             ' "</BODY>" is not counted, so lines written in its place later are
                             ' picked up on the next read.
                             readIndex -= 1
                             Exit Do
                         End If
                         returnLines.Add(oneLine)
-                        L3.Logger.Log(1, oneLine.Replace(vbCrLf, ""))
+                        L3.Logger.Log(LogLevels.ReadLog, oneLine.Replace(vbCrLf, ""))
                     End If
 
 
@@ -225,7 +225,7 @@ Class LogReader
             _readLogCount = readIndex
 
         Catch ex As Exception
-            L3.Logger.Log(999, ex.ToString)
+            L3.Logger.Log(LogLevels.ErrorLog, ex.ToString)
             Throw ex
         Finally
             If sr IsNot Nothing Then
@@ -237,7 +237,7 @@ Class LogReader
                 fs.Close()
                 fs = Nothing
             End If
-            L3.Logger.Log(20, "End")
+            L3.Logger.Log(LogLevels.Method, "End")
         End Try
 
 

@@ -21,7 +21,7 @@ Class OriginalLogHandler
 
 #Region "コンストラクタ"
     Friend Sub New()
-        _ThreadTimer.Interval = 100
+        _ThreadTimer.Interval = Define.LogTimer.OriginalLogInterval
     End Sub
 #End Region
 
@@ -49,7 +49,7 @@ Class OriginalLogHandler
     ''' followed by its end or cancel in the same batch shows nothing.
     ''' </summary>
     Friend Sub ReadCommit()
-        Dim signaInfoTarget As SignalInfo = Nothing
+        Dim signalInfoArashi As SignalInfo = Nothing
         Dim signalInfoTarot As SignalInfo = Nothing
         Dim signalInfoEnd As SignalInfo = Nothing
         Dim signalInfoLogout As SignalInfo = Nothing
@@ -60,7 +60,7 @@ Class OriginalLogHandler
             signaInfo = _EventQueue.Dequeue
             Select Case signaInfo.Signal
                 Case SignalInfo.eSignal.ArashiStart
-                    signaInfoTarget = signaInfo
+                    signalInfoArashi = signaInfo
                 Case SignalInfo.eSignal.TarotStart
                     ' A new tarot clears any earlier effect signal. It is kept only if its end is
                     ' still ahead; SetTime has already turned a past end into Date.MinValue.
@@ -147,9 +147,9 @@ ClearSignalingZone:
             signalInfoEnd.EndTime = _DateTime_TarotEnd
             RaiseEvent SendSignal(signalInfoEnd)
         End If
-        If signaInfoTarget IsNot Nothing AndAlso signaInfoTarget.EndTime > Date.Now Then
-            _DateTime_ArashiEnd = signaInfoTarget.EndTime
-            RaiseEvent SendSignal(signaInfoTarget)
+        If signalInfoArashi IsNot Nothing AndAlso signalInfoArashi.EndTime > Date.Now Then
+            _DateTime_ArashiEnd = signalInfoArashi.EndTime
+            RaiseEvent SendSignal(signalInfoArashi)
             _ThreadTimer.TimerStart()
         End If
         If signalInfoLogout IsNot Nothing AndAlso signalInfoLogout.EndTime > Date.Now Then
@@ -170,18 +170,18 @@ ClearSignalingZone:
     ''' </summary>
     Dim _prevDT As DateTime = Date.MaxValue
     Private Sub _ThreadTimer_Tick() Handles _ThreadTimer.Tick
-        Dim nowDateTime As DateTime = _prevDT
-        Dim nowDateTime2 As DateTime = Date.Now
-        _prevDT = nowDateTime2
+        Dim prevDateTime As DateTime = _prevDT
+        Dim nowDateTime As DateTime = Date.Now
+        _prevDT = nowDateTime
         Dim last As Integer '秒数
         Dim time As DateTime
 
         ' Each check covers the span after the previous tick up to and including this one, so each
         ' time fires once however the ticks are spaced.
-        If IsTimeBetween(nowDateTime, _DateTime_Logout, nowDateTime2) Then
+        If IsTimeBetween(prevDateTime, _DateTime_Logout, nowDateTime) Then
             RaiseEvent SendOriginalLog("*** ログアウト")
-            If _DateTime_TarotEnd > nowDateTime2 Then
-                last = DateDiff(DateInterval.Second, nowDateTime2, _DateTime_TarotEnd)
+            If _DateTime_TarotEnd > nowDateTime Then
+                last = DateDiff(DateInterval.Second, nowDateTime, _DateTime_TarotEnd)
                 ' Remaining seconds are shown as a time of day, so 5400 seconds gives "1時間30分".
                 ' This holds only for spans under 24 hours, and a tarot end set 2h59m30s after its
                 ' line stays within that.
@@ -192,12 +192,12 @@ ClearSignalingZone:
             '前回のTickイベント〜今回のTickイベントの間に終了時刻があったらログアウト表示
         End If
 
-        If IsTimeBetween(nowDateTime, _DateTime_TarotLast10, nowDateTime2) Then
+        If IsTimeBetween(prevDateTime, _DateTime_TarotLast10, nowDateTime) Then
             RaiseEvent SendOriginalLog("*** タロット残り　約10分")
             '前回のTickイベント〜今回のTickイベントの間に終了時刻があったらタロット残り10分表示
         End If
 
-        If IsTimeBetween(nowDateTime, _DateTime_TarotLast2, nowDateTime2) Then
+        If IsTimeBetween(prevDateTime, _DateTime_TarotLast2, nowDateTime) Then
             RaiseEvent SendOriginalLog("*** タロット残り　約2分")
             '前回のTickイベント〜今回のTickイベントの間に終了時刻があったらタロット残り2分表示
         End If
@@ -215,7 +215,7 @@ ClearSignalingZone:
         If logInfo.Type <> LogInfo.eLogType.Log Then
             Return
         End If
-        If logInfo.Message.StartsWith("嵐が来ました！　帆を広げていると転覆してしまいます！") Then
+        If logInfo.Message.StartsWith(Define.SpecialLog.Word_Arashi_Start) Then
             Dim arashiDT As DateTime = logInfo.LogDateTimeDT
             ' The storm ends 2 minutes after its line.
             SetTime(arashiDT, arashiDT, 0, 2, 0)
@@ -230,22 +230,22 @@ ClearSignalingZone:
             LogQueueAppend(SignalInfo.eSignal.TarotStart, tarotEndDT)
             Return
         End If
-        If logInfo.Message.StartsWith("タロットの効果が切れました") Then
+        If logInfo.Message.StartsWith(Define.SpecialLog.Word_Tarot_End) Then
             LogQueueAppend(SignalInfo.eSignal.TarotEnd, Date.MinValue)
         End If
 
-        If logInfo.Message.StartsWith("ログアウトまで5秒") Then
+        If logInfo.Message.StartsWith(Define.SpecialLog.Word_Logout_Start) Then
             Dim logoutDT As DateTime = logInfo.LogDateTimeDT
             ' Logout is expected 5.4 seconds after this line.
             SetTime(logoutDT, logoutDT, 0, 0, 5, 400)
             LogQueueAppend(SignalInfo.eSignal.LogoutStart, logoutDT)
         End If
-        If logInfo.Message.StartsWith("ログアウトがキャンセルされました") = True Then
+        If logInfo.Message.StartsWith(Define.SpecialLog.Word_Logout_Cancel) = True Then
             LogQueueAppend(SignalInfo.eSignal.LogoutCancel, Date.MinValue)
             Return
         End If
 
-        If logInfo.Message.StartsWith("あと10分放置状態が続くと自動的にログアウトします") = True Then
+        If logInfo.Message.StartsWith(Define.SpecialLog.Word_Houchi_Start) = True Then
             Dim houchiDT As DateTime = logInfo.LogDateTimeDT
             ' The idle logout is expected 10 minutes 0.4 seconds after its warning.
             SetTime(houchiDT, houchiDT, 0, 10, 0, 400)
@@ -253,7 +253,7 @@ ClearSignalingZone:
             Return
         End If
 
-        If logInfo.Message.StartsWith("放置状態が解除されました") = True Then
+        If logInfo.Message.StartsWith(Define.SpecialLog.Word_Houchi_Cancel) = True Then
             LogQueueAppend(SignalInfo.eSignal.HouchiCancel, Date.MinValue)
             Return
         End If
@@ -306,7 +306,7 @@ ClearSignalingZone:
         If targetTime = Date.MinValue Then
             Return False
         End If
-        If CBool(fromTime < targetTime) And CBool(targetTime <= toTime) Then Return True
+        If fromTime < targetTime And targetTime <= toTime Then Return True
         Return False
     End Function
 #End Region
