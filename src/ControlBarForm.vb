@@ -36,7 +36,7 @@ Public Class ControlBarForm
         ArashiTimerLabel.Text = ""
     End Sub
     Friend Sub SendMessage(ByVal key As String, ByVal arg As Object)
-        L3.Logger.Log(20, "Start")
+        L3.Logger.Log(LogLevels.Method, "Start")
 
         ' Both sides are lowered, so message keys match in any letter case.
         Select Case key.ToLower()
@@ -91,7 +91,7 @@ Public Class ControlBarForm
                 Me.Close()
             Case Else
         End Select
-        L3.Logger.Log(20, "End")
+        L3.Logger.Log(LogLevels.Method, "End")
     End Sub
 
     ''' <summary>
@@ -194,7 +194,7 @@ Public Class ControlBarForm
     End Sub
 
     Private Sub MenuBarForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        L3.Logger.Log(30, "Start")
+        L3.Logger.Log(LogLevels.SubRoutine, "Start")
 
         ' Settings are kept per FormConfigNo, so each bar restores its own state.
         Dim FormIdentifier = String.Format("MenuBar({0})", FormConfigNo)
@@ -230,7 +230,7 @@ Public Class ControlBarForm
             .Opacity = 0.8
         End With
         AddHandler _PopupWindow.PopupWindow_Clicked, AddressOf PopupWindow_Clicked
-        L3.Logger.Log(30, "End")
+        L3.Logger.Log(LogLevels.SubRoutine, "End")
     End Sub
 
     Private Sub MenuBarForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown

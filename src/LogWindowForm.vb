@@ -117,7 +117,7 @@ Partial Public Class LogWindowForm
 #Region " Actions "
     Friend Sub SendMessage(ByVal key As String, ByVal value As Object)
 
-        L3.Logger.Log(20, "Start")
+        L3.Logger.Log(LogLevels.Method, "Start")
 
         Select Case key.ToLower
             Case "Show".ToLower
@@ -150,7 +150,7 @@ Partial Public Class LogWindowForm
                 Me.FormClose()
         End Select
 
-        L3.Logger.Log(20, "End")
+        L3.Logger.Log(LogLevels.Method, "End")
 
     End Sub
 

@@ -8,7 +8,7 @@ Friend Class LogWindowSelectForm
     Private _formCloseFlag As Boolean = False
 
     Friend Sub SendMessage(ByVal key As String, ByVal value As Object)
-        L3.Logger.Log(20, "Start")
+        L3.Logger.Log(LogLevels.Method, "Start")
 
         Select Case key.ToLower()
             Case "Show".ToLower()
@@ -23,7 +23,7 @@ Friend Class LogWindowSelectForm
                 Me.Close()
         End Select
 
-        L3.Logger.Log(20, "End")
+        L3.Logger.Log(LogLevels.Method, "End")
     End Sub
     Friend Delegate Sub Delegate_SendMessage(ByVal key As String, ByVal value As Object)
 
