@@ -40,7 +40,7 @@ Public Class GhostBorderForm
 
     Private Sub BorderTopLabel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BorderTopLabel.Click
         'マス目に各ビット値を割り当てているので 2 の累乗を取り出す。
-        Dim currentBit As Integer = 2
+        Dim currentBit As Integer = CC_GhostLinkLabel.eBorderSet.Top
 
         ' Test the bit before adding or subtracting it; adding an already set bit would carry into
         ' the next one (Top 2 + 2 = 4, which is Right).
@@ -57,7 +57,7 @@ Public Class GhostBorderForm
 
     Private Sub BorderLeftLabel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BorderLeftLabel.Click
         'マス目に各ビット値を割り当てているので 2 の累乗を取り出す。
-        Dim currentBit As Integer = 1
+        Dim currentBit As Integer = CC_GhostLinkLabel.eBorderSet.Left
 
         If (_borderSet And currentBit) > 0 Then
             _borderSet -= currentBit
@@ -71,7 +71,7 @@ Public Class GhostBorderForm
 
     Private Sub BorderBottomLabel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BorderBottomLabel.Click
         'マス目に各ビット値を割り当てているので 2 の累乗を取り出す。
-        Dim currentBit As Integer = 8
+        Dim currentBit As Integer = CC_GhostLinkLabel.eBorderSet.Bottom
 
         If (_borderSet And currentBit) > 0 Then
             _borderSet -= currentBit
@@ -85,7 +85,7 @@ Public Class GhostBorderForm
 
     Private Sub BorderRightLabel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BorderRightLabel.Click
         'マス目に各ビット値を割り当てているので 2 の累乗を取り出す。
-        Dim currentBit As Integer = 4
+        Dim currentBit As Integer = CC_GhostLinkLabel.eBorderSet.Right
 
         If (_borderSet And currentBit) > 0 Then
             _borderSet -= currentBit
@@ -104,7 +104,7 @@ Public Class GhostBorderForm
 
         '上枠
         currentBit = CC_GhostLinkLabel.eBorderSet.Top
-        label = CType(BorderTopLabel, Label)
+        label = BorderTopLabel
 
         If (_borderSet And currentBit) > 0 Then
             label.BackColor = SelectedBorderColor
@@ -116,7 +116,7 @@ Public Class GhostBorderForm
 
         '左枠
         currentBit = CC_GhostLinkLabel.eBorderSet.Left
-        label = CType(BorderLeftLabel, Label)
+        label = BorderLeftLabel
 
         If (_borderSet And currentBit) > 0 Then
             label.BackColor = SelectedBorderColor
@@ -126,7 +126,7 @@ Public Class GhostBorderForm
 
         '右枠
         currentBit = CC_GhostLinkLabel.eBorderSet.Right
-        label = CType(BorderRightLabel, Label)
+        label = BorderRightLabel
 
         If (_borderSet And currentBit) > 0 Then
             label.BackColor = SelectedBorderColor
@@ -136,7 +136,7 @@ Public Class GhostBorderForm
 
         '下枠
         currentBit = CC_GhostLinkLabel.eBorderSet.Bottom
-        label = CType(BorderBottomLabel, Label)
+        label = BorderBottomLabel
 
         If (_borderSet And currentBit) > 0 Then
             label.BackColor = SelectedBorderColor
