@@ -36,10 +36,10 @@ Partial Public Class LogWindowForm
         Me.GhostToggleButton_CheckedChanged(Me.GhostToggleButton, Nothing)
 
         '幽体枠
-        Dim int As Integer
-        Me._formInfoKeeper.GetSetting("GhostBorder", int, 1)
-        Me.GhostToggleButton.BorderSet = CType(int, CC_GhostLinkLabel.eBorderSet)
-        Me._GhostBorderForm_SelectedBorderChanged(CType(int, CC_GhostLinkLabel.eBorderSet))
+        Dim ghostBorder As Integer
+        Me._formInfoKeeper.GetSetting("GhostBorder", ghostBorder, 1)
+        Me.GhostToggleButton.BorderSet = CType(ghostBorder, CC_GhostLinkLabel.eBorderSet)
+        Me._GhostBorderForm_SelectedBorderChanged(CType(ghostBorder, CC_GhostLinkLabel.eBorderSet))
 
         '透明度
         Dim value As Integer
@@ -258,9 +258,7 @@ Partial Public Class LogWindowForm
         '--------------------------------------------------------------------
         ' ウィンドウ選択ボタン
         '--------------------------------------------------------------------
-        Dim number As Integer = Me._windowNo
-
-        Me._ParentThread.SendMessage("LogWindowSelectForm.Show", number)
+        Me._ParentThread.SendMessage("LogWindowSelectForm.Show", Me._windowNo)
 
     End Sub
 
@@ -359,8 +357,7 @@ Partial Public Class LogWindowForm
     End Sub
 
     Private Sub _OpacityForm_ValueChanged(ByVal value As Integer) Handles _OpacityForm.ValueChanged
-        Dim td As Double = CDbl(value / 100)
-        Me.GhostFormMaterializer.FormOpacity = CDbl(td)
+        Me.GhostFormMaterializer.FormOpacity = value / 100
 
         Me._formInfoKeeper.PutSetting("Opacity", value, True)
 
@@ -451,20 +448,20 @@ Partial Public Class LogWindowForm
 
         Dim tooltip As String = String.Join(" / ", colorlist.ToArray) & String.Format(" [{0}]", rgb)
 
-        Dim bothOrder As Integer
+        Dim separatorIndex As Integer
         Dim labelClone As CC_LinkLabel = Me.GetLabelTemplate()
 
         Me.ToolTip1.SetToolTip(labelClone, tooltip)
-        labelClone.ForeColor = CType(JALMERIX.L3.Util.Colors.RGBtoColor(rgb, True), System.Drawing.Color)
-        labelClone.ForeColor_Hover = CType(JALMERIX.L3.Util.Colors.RGBtoColor(rgb, True), System.Drawing.Color)
+        labelClone.ForeColor = JALMERIX.L3.Util.Colors.RGBtoColor(rgb, True)
+        labelClone.ForeColor_Hover = JALMERIX.L3.Util.Colors.RGBtoColor(rgb, True)
         labelClone.Text = "■"
         labelClone.Tag = rgb
         AddHandler labelClone.Click, AddressOf CC_LogButton_Click
 
 
-        bothOrder = Me.LogSelectPanel.Controls.IndexOf(Me.LogColorSeparator)
+        separatorIndex = Me.LogSelectPanel.Controls.IndexOf(Me.LogColorSeparator)
         Me.LogSelectPanel.Controls.Add(labelClone)
-        Me.LogSelectPanel.Controls.SetChildIndex(labelClone, bothOrder)
+        Me.LogSelectPanel.Controls.SetChildIndex(labelClone, separatorIndex)
     End Sub
 
     Private Function GetLabelTemplate() As CC_LinkLabel
@@ -919,8 +916,7 @@ Partial Public Class LogWindowForm
 
     Private Sub LineCopyToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LineCopyToolStripMenuItem.Click
         Try
-            Dim wklPackedLine As String = Me._selectedLine
-            System.Windows.Forms.Clipboard.SetText(wklPackedLine)
+            System.Windows.Forms.Clipboard.SetText(Me._selectedLine)
 
         Catch ex As Exception
 
@@ -930,8 +926,7 @@ Partial Public Class LogWindowForm
 
     Private Sub NameCopyToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles NameCopyToolStripMenuItem.Click
         Try
-            Dim wklPackedLine As String = Me._selectedLogInfo.Talker
-            System.Windows.Forms.Clipboard.SetText(wklPackedLine)
+            System.Windows.Forms.Clipboard.SetText(Me._selectedLogInfo.Talker)
 
         Catch ex As Exception
 
@@ -986,8 +981,7 @@ Partial Public Class LogWindowForm
 
     Private Sub MessageCopyToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MessageCopyToolStripMenuItem.Click
         Try
-            Dim wklPackedLine As String = Me._selectedLogInfo.Message
-            System.Windows.Forms.Clipboard.SetText(wklPackedLine)
+            System.Windows.Forms.Clipboard.SetText(Me._selectedLogInfo.Message)
 
         Catch ex As Exception
 
@@ -996,8 +990,7 @@ Partial Public Class LogWindowForm
 
     Private Sub RGBCopyToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RGBCopyToolStripMenuItem.Click
         Try
-            Dim wklPackedLine As String = Me._selectedLogInfo.RGB
-            System.Windows.Forms.Clipboard.SetText(wklPackedLine)
+            System.Windows.Forms.Clipboard.SetText(Me._selectedLogInfo.RGB)
 
         Catch ex As Exception
 
