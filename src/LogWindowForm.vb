@@ -486,23 +486,23 @@ Partial Public Class LogWindowForm
         Next
     End Sub
 
-    Private Sub AppendLog(ByVal flaggedLogSourceLines As List(Of JALMERIX.DOL.LogInfo))
+    Private Sub AppendLog(ByVal logInfoList As List(Of JALMERIX.DOL.LogInfo))
         '-----------------------------------------------------------------------------------------------------
         ' 受信したログシートを書く
         '-----------------------------------------------------------------------------------------------------
-        Dim fllritem As DOL.LogInfo
-        For Each fllritem In flaggedLogSourceLines
+        Dim logInfo As DOL.LogInfo
+        For Each logInfo In logInfoList
             '-----------------------------------------------------------------------------------------------------
             ' フィルタ処理されたログはフィルタタブかフィルタタブプールへ
             '-----------------------------------------------------------------------------------------------------
-            If fllritem.IsFilterd = True Then
+            If logInfo.IsFilterd = True Then
                 If Me._TextBoxList.ContainsKey("Filter") Then
-                    Me.AppendLog("Filter", fllritem)
+                    Me.AppendLog("Filter", logInfo)
                 Else
                     If Me._PoolLog.ContainsKey("Filter") = False Then
                         Me._PoolLog.Add("Filter", New List(Of DOL.LogInfo))
                     End If
-                    Me._PoolLog.Item("Filter").Add(fllritem)
+                    Me._PoolLog.Item("Filter").Add(logInfo)
                 End If
                 Continue For
             End If
@@ -512,54 +512,54 @@ Partial Public Class LogWindowForm
             '-----------------------------------------------------------------------------------------------------
             '【すべて】
             If Me._TextBoxList.ContainsKey("All") Then
-                Me.AppendLog("All", fllritem)
+                Me.AppendLog("All", logInfo)
             Else
                 If Me._PoolLog.ContainsKey("All") = False Then
                     Me._PoolLog.Add("All", New List(Of DOL.LogInfo))
                 End If
-                Me._PoolLog.Item("All").Add(fllritem)
+                Me._PoolLog.Item("All").Add(logInfo)
             End If
 
             '【呼出】
-            If fllritem.IsCalled Then
+            If logInfo.IsCalled Then
                 If Me._TextBoxList.ContainsKey("Call") Then
-                    Me.AppendLog("Call", fllritem)
+                    Me.AppendLog("Call", logInfo)
                 Else
                     If Me._PoolLog.ContainsKey("Call") = False Then
                         Me._PoolLog.Add("Call", New List(Of DOL.LogInfo))
                     End If
-                    Me._PoolLog.Item("Call").Add(fllritem)
+                    Me._PoolLog.Item("Call").Add(logInfo)
                 End If
             End If
             '-----------------------------------------------------------------------------------------------------
             ' 色分けログはチェック済みならそのタブへ，未チェックならタブをつくなと伝えかつタブプールへ
             '-----------------------------------------------------------------------------------------------------
-            If Me._TextBoxList.ContainsKey(fllritem.RGB) Then
-                Me.AppendLog(fllritem.RGB, fllritem)
+            If Me._TextBoxList.ContainsKey(logInfo.RGB) Then
+                Me.AppendLog(logInfo.RGB, logInfo)
             Else
-                If Me._PoolLog.ContainsKey(fllritem.RGB) = False Then
-                    Me._PoolLog.Add(fllritem.RGB, New List(Of DOL.LogInfo))
-                    Me.Add_LogChangeButton(fllritem.RGB)
+                If Me._PoolLog.ContainsKey(logInfo.RGB) = False Then
+                    Me._PoolLog.Add(logInfo.RGB, New List(Of DOL.LogInfo))
+                    Me.Add_LogChangeButton(logInfo.RGB)
                 End If
-                Me._PoolLog.Item(fllritem.RGB).Add(fllritem)
+                Me._PoolLog.Item(logInfo.RGB).Add(logInfo)
             End If
 
             '------------------------------------------------------------------------------------------------------
             ' Tellログはアクティブでかつ選択相手なら表示より先に設定
             '------------------------------------------------------------------------------------------------------
-            If (fllritem.Type = DOL.LogInfo.eLogType.TellRecv) OrElse (fllritem.Type = DOL.LogInfo.eLogType.TellSend) Then
-                Dim tell_senderName As String = fllritem.Talker
+            If (logInfo.Type = DOL.LogInfo.eLogType.TellRecv) OrElse (logInfo.Type = DOL.LogInfo.eLogType.TellSend) Then
+                Dim tell_senderName As String = logInfo.Talker
                 Dim key As String = String.Format("Tell:{0}", tell_senderName)
 
                 If Me._TextBoxList.ContainsKey(key) Then
-                    Me.AppendLog(key, fllritem)
+                    Me.AppendLog(key, logInfo)
                 Else
                     If Me._PoolLog.ContainsKey(key) = False Then
                         Me._PoolLog.Add(key, New List(Of DOL.LogInfo))
                         Me._LogTellSelectForm.AddTellTarget(tell_senderName)
                         Me.LogTellLinkButton.Enabled = True
                     End If
-                    Me._PoolLog.Item(key).Add(fllritem)
+                    Me._PoolLog.Item(key).Add(logInfo)
 
                 End If
 
@@ -569,21 +569,21 @@ Partial Public Class LogWindowForm
             '------------------------------------------------------------------------------------------------------
             ' Log行かつ，Tell先メッセージ だったら___センターメニュー選択に追加
             '------------------------------------------------------------------------------------------------------
-            If (fllritem.Type = DOL.LogInfo.eLogType.Log) Then
+            If (logInfo.Type = DOL.LogInfo.eLogType.Log) Then
                 Dim tell_senderName As String = String.Empty
 
-                If Me.IsTellFailedLog(fllritem.Message, tell_senderName) Then
+                If Me.IsTellFailedLog(logInfo.Message, tell_senderName) Then
                     Dim key As String = String.Format("Tell:{0}", tell_senderName)
 
                     If Me._TextBoxList.ContainsKey(key) Then
-                        Me.AppendLog(key, fllritem)
+                        Me.AppendLog(key, logInfo)
                     Else
                         If Me._PoolLog.ContainsKey(key) = False Then
                             Me._PoolLog.Add(key, New List(Of DOL.LogInfo))
                             Me._LogTellSelectForm.AddTellTarget(tell_senderName)
                             Me.LogTellLinkButton.Enabled = True
                         End If
-                        Me._PoolLog.Item(key).Add(fllritem)
+                        Me._PoolLog.Item(key).Add(logInfo)
                     End If
 
                 End If
@@ -600,21 +600,21 @@ Partial Public Class LogWindowForm
         ' 同じログを2度連続しては書かないように制御を加えた (直前のログはタブごと)
         ' LogInfoを渡されることで、ハンギングテキストを有効にした
         '-----------------------------------------------------------------------------------------------------
-        Dim flaggedLogSourceLine As String = loginfo.LineText
-        Dim flaggedAliasName As String = loginfo.RGB
+        Dim lineText As String = loginfo.LineText
+        Dim rgb As String = loginfo.RGB
         Dim leftPart As String = loginfo.LeftPart
         Dim rtbRightPart As String = loginfo.Message
 
         Dim prevLogSourceLine As String = Nothing
         Me._prevLogSourceLine.TryGetValue(key, prevLogSourceLine)
-        If Me.SameLogIgnoreToggleButton.Checked AndAlso prevLogSourceLine = flaggedAliasName & ":" & flaggedLogSourceLine Then Return
+        If Me.SameLogIgnoreToggleButton.Checked AndAlso prevLogSourceLine = rgb & ":" & lineText Then Return
 
-        Me._prevLogSourceLine(key) = flaggedAliasName & ":" & flaggedLogSourceLine
+        Me._prevLogSourceLine(key) = rgb & ":" & lineText
 
         Dim isBold As Boolean = False
         If loginfo.CallAction IsNot Nothing Then isBold = loginfo.CallAction.LogIsBold
 
-        Me._TextBoxList(key).AppendHangingText(flaggedAliasName, leftPart, rtbRightPart, isBold)
+        Me._TextBoxList(key).AppendHangingText(rgb, leftPart, rtbRightPart, isBold)
 
     End Sub
 
@@ -935,15 +935,15 @@ Partial Public Class LogWindowForm
 
     Private Sub TellCopyToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TellCopyToolStripMenuItem.Click
         Try
-            Dim wklPackedLine As String = "/tell "
+            Dim tellCommand As String = "/tell "
 
             If Me._selectedLogInfo.Talker.Length > 0 Then
-                wklPackedLine = wklPackedLine & Me._selectedLogInfo.Talker & " "
+                tellCommand = tellCommand & Me._selectedLogInfo.Talker & " "
             Else
-                wklPackedLine = wklPackedLine & Me._selectedWord & " "
+                tellCommand = tellCommand & Me._selectedWord & " "
             End If
 
-            System.Windows.Forms.Clipboard.SetText(wklPackedLine)
+            System.Windows.Forms.Clipboard.SetText(tellCommand)
 
         Catch ex As Exception
 
