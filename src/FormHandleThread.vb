@@ -81,7 +81,7 @@ Partial Friend Class FormHandleThread
         Dim minute As String
 
         ' The name must be at least 14 characters or Substring throws. If characters 4 to 11 are
-        ' "24051320" and ThreadSeqNo is 3, the caption is "[3] 24/05 13:20".
+        ' "05241320" and ThreadSeqNo is 3, the caption is "[3] 05/24 13:20".
         Dim fileName As String = New IO.FileInfo(Me._WatchLogFilePath).Name.Substring(0, 14)
         month = fileName.Substring(4, 2)
         day = fileName.Substring(6, 2)
