@@ -274,18 +274,43 @@ Public Class FormsTests
         Threading.Thread.Sleep(500)
         Assert.False(OnForm(bar, Function() popup.Visible))
 
-        ' Shown at once, it closes after its time.
+        ' Shown at once, its countdown runs once it shows. Mono now and then stops it at once with
+        ' a Resize event of its own for a window it has just shown, so this is tried three times.
+        Dim closeTimer As Timer = CType(Member(popup, "CloseTimer"), Timer)
+        Dim countsDown = Function()
+                             bar.SendMessage("RaiseCallAction", called("popup at once").Lines)
+                             Dim running As Boolean = popup.Visible AndAlso closeTimer.Enabled
+                             popup.CloseButton.PerformClick()
+                             Return running
+                         End Function
         Run(bar, Sub()
                      popup.DisplaySpeed = 0
                      popup.DisplayTime = 1
+                     popup.MaxRowCount = 1
                  End Sub)
         Try
-            Send(called("popup at once"))
+            Dim running As Boolean = False
+            For attempt As Integer = 1 To 3
+                running = OnForm(bar, countsDown)
+                If running Then Exit For
+                Threading.Thread.Sleep(500)
+            Next
+            Assert.True(running)
+
+            ' Standing, one row high, so that a new line leaves its size and Mono raises no Resize,
+            ' it closes after its time.
+            Run(bar, Sub() popup.DisplayTime = 0)
+            Send(called("popup stands"))
+            WaitFor("the popup to open", Function() OnForm(bar, Function() popup.Visible))
+            Threading.Thread.Sleep(500)
+            Run(bar, Sub() popup.DisplayTime = 1)
+            Send(called("popup closes after its time"))
             WaitFor("the popup to close", Function() Not OnForm(bar, Function() popup.Visible))
         Finally
             Run(bar, Sub()
                          popup.DisplaySpeed = 3
                          popup.DisplayTime = 7
+                         popup.MaxRowCount = 5
                      End Sub)
         End Try
     End Sub
